@@ -1,0 +1,646 @@
+Imports System.IO.Ports
+Imports System.IO
+Imports System.ComponentModel
+Imports System.Text
+
+Partial Public Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Private Sub ler_temp()
+        On Error GoTo ErrLer_temp
+
+        Dim strFile As String
+        Dim linha, bufferA1, bufferMSG As String
+        Dim nFone As Byte
+        Dim nNumeroSerie As ULong
+        Dim cont, nbit As Byte
+        Dim numbit, numbit2 As Integer
+        Dim ufi32 As ULong
+        Dim nCont As Byte
+
+        strFile = FileIO.SpecialDirectories.MyDocuments + "\rxtelviza.txt"
+        Dim file As New StreamReader(strFile, System.Text.Encoding.UTF8, False, 4096)
+        ' contMsg must start at zero because it is counted up again on every read.
+        contMsg = 0
+        ' Busca os telefones dentro de FONES
+        UpdateProgressBar("Lendo arquivo...")
+        Do
+            linha = file.ReadLine()
+        Loop Until file.EndOfStream Or InStr(linha, "Fones:") > 0
+        UpdateProgressBar("Preenchendo telefones...")
+        nFone = 1
+        Do
+            linha = file.ReadLine()
+            ' Blank lines are skipped, except a blank last line, which is stored as a phone.
+            If Not file.EndOfStream And linha = "" Then Continue Do
+            If linha = "Permissoes:" Then Exit Do
+            ' m_strTelefone is indexed from 1 to 8, so the array must already be sized for index 8
+            ' before this runs.
+            m_strTelefone(nFone) = linha
+            nFone += 1
+            If nFone > 8 Then GoTo EndFones
+        Loop
+EndFones:
+        file.BaseStream.Seek(0, SeekOrigin.Begin)
+        ' Busca as permissoes dentro de P1-P8
+        ' Lê os bits do dword e preenche P1-P8 de acordo
+        ' P1=bits 1-4 b0 = fone 1, b1=fone2, ... b31=fone 32
+        UpdateProgressBar("Lendo arquivo...")
+        Do
+            linha = file.ReadLine()
+        Loop Until file.EndOfStream Or InStr(linha, "Permissoes:") > 0
+        UpdateProgressBar("Lendo arquivo...")
+        nFone = 1
+        Do
+            linha = file.ReadLine()
+            If Not file.EndOfStream And linha = "" Then Continue Do
+            If linha = "SMS:" Then Exit Do
+            nNumeroSerie = Convert.ToUInt64(CDec(linha))
+            nbit = 1
+            Do
+                ' An all-ones value (4294967295) is not halved, so every one of the 32 bits reads
+                ' as set. Any other value is split into bits by halving, lowest bit first.
+                If nNumeroSerie = 4294967295.0 Then
+                    numbit = 1
+                Else
+                    ' The remainder after halving is the current lowest bit. For example, 6 gives
+                    ' 0, 1, 1 and then zeros, so bits 2 and 3 are checked for this phone.
+                    numbit = nNumeroSerie - 2 * Fix(nNumeroSerie / 2)
+                    nNumeroSerie = Fix(nNumeroSerie / 2)
+                End If
+                If numbit = 1 Then
+                    MSG.setCheckAt(nbit, nFone, True)
+                Else
+                    MSG.setCheckAt(nbit, nFone, False)
+                End If
+                nbit += 1
+            Loop While nbit <= 32
+            nFone += 1
+            If nFone > 8 Then GoTo EndPermissoes
+        Loop
+EndPermissoes:
+        ' Busca as mensagens dentro de SMS
+        UpdateProgressBar("Lendo SMS...")
+        file.BaseStream.Seek(0, SeekOrigin.Begin)
+        Do
+            linha = file.ReadLine()
+        Loop Until file.EndOfStream Or InStr(linha, "SMS:") > 0
+        nFone = 1
+        Do
+            linha = file.ReadLine()
+            If Not file.EndOfStream And linha = "" Then Continue Do
+            If linha = "MSG:" Then Exit Do
+            ' Lines that are empty or a single space fill their slot but are not counted in
+            ' contMsg.
+            If linha <> "" And linha <> " " Then contMsg = contMsg + 1
+            MSG.m_strMsg(nFone) = linha
+            nFone += 1
+            If nFone > 32 Then GoTo EndSMS
+        Loop
+EndSMS:
+        ' Busca as mensagens seriais dentro de MSG:
+        ' L1=m1-m32 Linha 1
+        ' L2=m1-m32 Linha 2
+        ' L3=m1-m32 Linha 3
+        UpdateProgressBar("Lendo MSG...")
+        Dim status As Byte
+        Dim nBuffer As Byte
+        status = 0
+        file.BaseStream.Seek(0, SeekOrigin.Begin)
+        Do
+            linha = file.ReadLine()
+        Loop Until file.EndOfStream Or InStr(linha, "MSG:") > 0
+        ' Serial messages are read as fixed records of 13 characters, one character at a time, not
+        ' line by line.
+        nBuffer = 13
+        UpdateProgressBar("Lendo nodos...")
+        nFone = 1
+        Do
+            bufferMSG = ""
+            For cont = 1 To nBuffer
+                nCont = 0
+                nCont = file.Read
+                ' Only a CR in the first position of a record gets special treatment. A CR
+                ' anywhere else is just copied into the buffer.
+                If nCont = 13 And cont = 1 Then ' se primeiro caracter de cada linha for 13 (enter)
+                    nCont = file.Read
+                    If nCont = 10 And cont = 1 Then ' se próximo ficar for 10, trata-se de apenas uma linha vazia. Resposta 12
+                        nFone -= 1
+                        status = 1                      ' fica marcado que teve uma linha vazia e não deve tratar o buffer
+                        Exit For
+                    Else
+                        If nCont = 32 Then
+                            ' CR followed by a space is stored as character 12. DesmontaStringDx
+                            ' reads character 12 in position 5 as a DxNet origin.
+                            bufferMSG += ChrW(12)
+                        Else
+                            ' Both characters of a CR pair count as one record position, so this
+                            ' record takes 14 characters from the file.
+                            bufferMSG += ChrW(13) & Chr(nCont)           ' caso não seja uma linha vazia concatena a string do buffer
+                        End If
+                    End If
+                Else
+                    bufferMSG = bufferMSG & Chr(nCont)           ' caso não seja uma linha vazia concatena a string do buffer
+                End If
+            Next
+            If status <> 1 Then
+                MSG.m_strMsgSerial(nFone) = bufferMSG
+            End If
+            status = 0
+            nFone += 1
+        Loop While nFone <= 32
+
+        ' Lê informações dentro de NUM: em ordem sequencial
+        ' Verifica se existe algo após NUM em modelagens anteriores
+
+        file.BaseStream.Seek(0, SeekOrigin.Begin)
+        file.BaseStream.Seek(0, SeekOrigin.Begin)
+        Do
+            linha = file.ReadLine()
+        Loop Until file.EndOfStream Or InStr(linha, "NUM:") > 0
+        UpdateProgressBar("Lendo NUM...")
+PRODUCT_ID:
+        linha = file.ReadLine()
+        If Not file.EndOfStream And linha = "" Then GoTo PRODUCT_ID
+        If linha = "OTL:" Then GoTo OPERATION_PARAMETERS
+        If linha = "1" Then            ' Verifica modelo antigo, até 1.36
+
+        End If
+        GoTo PRODUCT_ID
+
+        ' Busca os parametros de operaçao dentro de OTL
+OPERATION_PARAMETERS:
+        UpdateProgressBar("Lendo OTL...")
+        file.BaseStream.Seek(0, SeekOrigin.Begin)
+        file = FindBin(file, "OTL:")
+GET_OTL:
+        linha = file.ReadLine()
+        If Not file.EndOfStream And linha = "" Then GoTo GET_OTL
+        If linha = "CSD:" Then GoTo CSD2STRING
+        m_strOperadora = linha
+        GoTo GET_OTL
+
+        ' Busca CSD2String dentro de CSD
+CSD2STRING:
+        UpdateProgressBar("Lendo CSD...")
+        file.BaseStream.Seek(0, SeekOrigin.Begin)
+        Do
+            linha = file.ReadLine()
+        Loop Until file.EndOfStream Or InStr(linha, "CSD:") > 0
+Get_CSD2STRING:
+        linha = file.ReadLine()
+        If Not file.EndOfStream And linha = "" Then GoTo Get_CSD2STRING
+        If linha = "POS:" Then GoTo GET_POS2STRING
+        bufferA1 = Mid(linha, 1, 3)     ' parte inicial
+        numbit = CInt(bufferA1)
+        numbit2 = numbit And 1
+        numbit2 = numbit And 2
+        numbit2 = numbit And 4
+        numbit2 = numbit And 8
+        bufferA1 = Mid(linha, 5, 3)
+        bufferA1 = Mid(linha, 9, 3)
+        GoTo Get_CSD2STRING
+
+        ' Busca as linhas dentro de LIN
+        ' Divide cada linha em A1, A2, BB e casas decimais
+GET_POS2STRING:
+        UpdateProgressBar("Lendo LIN...")
+        file.BaseStream.Seek(0, SeekOrigin.Begin)
+        Do
+            linha = file.ReadLine()
+        Loop Until file.EndOfStream Or InStr(linha, "LIN:") > 0
+        nFone = 1
+        Do
+            linha = file.ReadLine()
+            If Not file.EndOfStream And linha = "" Then Continue Do
+            If linha = "MSG:" Then GoTo EndLIN
+            If linha = "Fones:" Then GoTo EndLIN
+            linha = removenull(linha)
+            ' Columns 1-4, 6-9 and 11-14 hold A1, A2 and BB. Columns 5, 10 and 15 are separators.
+            bufferA1 = Mid(linha, 1, 4)     ' parte inicial
+            MSG.m_nA1(nFone) = Val(bufferA1)
+            bufferA1 = Mid(linha, 6, 4)
+            MSG.m_nA2(nFone) = Val(bufferA1)
+            bufferA1 = Mid(linha, 11, 4)
+            MSG.m_nBB(nFone) = Val(bufferA1)
+            ' The digit in column 16 selects the decimal mask. Any other character leaves the
+            ' previous mask for this line in place.
+            If Mid(linha, 16, 1) = "0" Then                 ' apenas inteiro
+                MSG.m_strPt(nFone) = "0000"
+            ElseIf Mid(linha, 16, 1) = "1" Then             ' 1 casa decimal
+                MSG.m_strPt(nFone) = "000,0"
+            ElseIf Mid(linha, 16, 1) = "2" Then             ' 2 casas decimais
+                MSG.m_strPt(nFone) = "00,00"
+            ElseIf Mid(linha, 16, 1) = "3" Then             ' 3 casas decimais
+                MSG.m_strPt(nFone) = "0,000"
+            ElseIf Mid(linha, 16, 1) = "4" Then             ' 4 casas decimais
+                MSG.m_strPt(nFone) = ",0000"
+            End If
+            nFone += 1
+            If nFone > 32 Then GoTo EndLIN
+        Loop
+EndLIN:
+        ' Atenção ao status das entradas e saidas e alterá-los na classe
+        ' Busca entradas de IO com permissao para liga
+        ' EntradaLiga:
+
+        UpdateProgressBar("Lendo IO Liga...")
+        ' Indices run from 0 to 32, and only 1 to 32 are used.
+        Dim IO_IN(32), IO_OUT(32) As Boolean
+        Do
+            linha = file.ReadLine()
+        Loop Until file.EndOfStream Or InStr(linha, "EntradaLiga:") > 0
+        nFone = 1
+        Do
+            linha = file.ReadLine()
+            If Not file.EndOfStream And linha = "" Then Continue Do
+            If linha = "EntradaDesliga:" Then GoTo EndEntradaLiga
+            nNumeroSerie = Convert.ToUInt64(CDec(linha))
+            nbit = 1
+            Do
+                If nNumeroSerie = 4294967295.0 Then
+                    numbit = 1
+                Else
+                    numbit = nNumeroSerie - 2 * Fix(nNumeroSerie / 2)
+                    nNumeroSerie = Fix(nNumeroSerie / 2)
+                End If
+                If numbit = 1 Then
+                    MSG.setCheckAtInOn(nbit, nFone, True)
+                    ' Each input line is one of 4 inputs, and each of its 32 bits is a message
+                    ' slot. A set bit marks that message as coming from IO and going to Celular.
+                    MSG.m_strOrigem(nbit) = "IO"
+                    MSG.m_strDestino(nbit) = "Celular"
+                    IO_IN(nbit) = True
+                Else
+                    MSG.setCheckAtInOn(nbit, nFone, False)
+                    IO_IN(nbit) = False
+                End If
+                nbit += 1
+            Loop While nbit <= 32
+            nFone += 1
+            If nFone > 4 Then GoTo EndEntradaLiga
+        Loop
+EndEntradaLiga:
+        ' Busca entradas de IO com permissao para desliga
+        ' EntradaDesliga:
+
+        UpdateProgressBar("Lendo IO Desliga...")
+        Do
+            linha = file.ReadLine()
+        Loop Until file.EndOfStream Or InStr(linha, "EntradaDesliga:") > 0
+        nFone = 1
+        Do
+            linha = file.ReadLine()
+            If Not file.EndOfStream And linha = "" Then Continue Do
+            If linha = "SaidaLiga:" Then GoTo EndEntradaDesliga
+            nNumeroSerie = Convert.ToUInt64(CDec(linha))
+            nbit = 1
+            Do
+                If nNumeroSerie = 4294967295.0 Then
+                    numbit = 1
+                Else
+                    numbit = nNumeroSerie - 2 * Fix(nNumeroSerie / 2)
+                    nNumeroSerie = Fix(nNumeroSerie / 2)
+                End If
+                If numbit = 1 Then
+                    MSG.setCheckAtInOff(nbit, nFone, True)
+                    MSG.m_strOrigem(nbit) = "IO"
+                    MSG.m_strDestino(nbit) = "Celular"
+                    IO_IN(nbit) = True
+                Else
+                    MSG.setCheckAtInOff(nbit, nFone, False)
+                    IO_IN(nbit) = False
+                End If
+                nbit += 1
+            Loop While nbit <= 32
+            nFone += 1
+            If nFone > 4 Then GoTo EndEntradaDesliga
+        Loop
+EndEntradaDesliga:
+        ' Busca saidas de IO com permissao para liga
+        ' SaidaLiga:
+
+        UpdateProgressBar("Lendo IO Saida Liga...")
+        Do
+            linha = file.ReadLine()
+        Loop Until file.EndOfStream Or InStr(linha, "SaidaLiga:") > 0
+        nFone = 1
+        Do
+            linha = file.ReadLine()
+            If Not file.EndOfStream And linha = "" Then Continue Do
+            If linha = "SaidaDesliga:" Then GoTo EndSaidaLiga
+            linha = removenull(linha)
+            nNumeroSerie = Convert.ToUInt64(CDec(linha))
+            nbit = 1
+            Do
+                If nNumeroSerie = 4294967295.0 Then
+                    numbit = 1
+                Else
+                    numbit = nNumeroSerie - 2 * Fix(nNumeroSerie / 2)
+                    nNumeroSerie = Fix(nNumeroSerie / 2)
+                End If
+                ' In the output sections each line is one message (up to 32) and holds only 4
+                ' bits, one per output. The arguments are therefore (message, output), the reverse
+                ' of the input sections.
+                If numbit = 1 Then
+                    MSG.setCheckAtOutOn(nFone, nbit, True)
+                    MSG.m_strDestino(nFone) = "IO"
+                    IO_OUT(nFone) = True
+                Else
+                    MSG.setCheckAtOutOn(nFone, nbit, False)
+                    IO_OUT(nFone) = False
+                End If
+                nbit += 1
+            Loop While nbit <= 4
+            nFone += 1
+            If nFone > 32 Then GoTo EndSaidaLiga
+        Loop
+EndSaidaLiga:
+        ' Busca saidas de IO com permissao para desliga
+        ' SaidaDesliga:
+
+        UpdateProgressBar("Lendo IO Saida Desliga...")
+        Do
+            linha = file.ReadLine()
+        Loop Until file.EndOfStream Or InStr(linha, "SaidaDesliga:") > 0
+        nFone = 1
+        Do
+            linha = file.ReadLine()
+            If Not file.EndOfStream And linha = "" Then Continue Do
+            If linha = "ContaPulsos:" Then GoTo EndSaidaDesliga
+            linha = removenull(linha)
+            nNumeroSerie = Convert.ToUInt64(CDec(linha))
+            nbit = 1
+            Do
+                If nNumeroSerie = 4294967295.0 Then
+                    numbit = 1
+                Else
+                    numbit = nNumeroSerie - 2 * Fix(nNumeroSerie / 2)
+                    nNumeroSerie = Fix(nNumeroSerie / 2)
+                End If
+                If numbit = 1 Then
+                    MSG.setCheckAtOutOff(nFone, nbit, True)
+                    MSG.m_strDestino(nFone) = "IO"
+                    IO_OUT(nFone) = True
+                Else
+                    MSG.setCheckAtOutOff(nFone, nbit, False)
+                    IO_OUT(nFone) = False
+                End If
+                nbit += 1
+            Loop While nbit <= 4
+            nFone += 1
+            If nFone > 32 Then GoTo EndSaidaDesliga
+        Loop
+EndSaidaDesliga:
+        ' Busca saidas de IO com permissao para ContaPulso
+        ' ContaPulsos:
+
+        UpdateProgressBar("Lendo IO Conta Pulsos...")
+        Do
+            linha = file.ReadLine()
+        Loop Until file.EndOfStream Or InStr(linha, "ContaPulsos:") > 0
+        nFone = 1
+        Do
+            linha = file.ReadLine()
+            If Not file.EndOfStream And linha = "" Then Continue Do
+            If linha = "ContadorRapido:" Then GoTo EndContaPulsos
+            ' A ContaPulsos line applies only to the first message whose "liga" check is set for
+            ' this input. Exit For stops at that message.
+            For nbit = 1 To 32
+                If MSG.getCheckAtInOn(nbit, nFone) Then
+                    MSG.setConta(nbit, nFone, CLng(linha))
+                    Exit For
+                End If
+            Next
+            nFone += 1
+            If nFone > 4 Then GoTo EndContaPulsos
+        Loop
+EndContaPulsos:
+
+        ' Busca contador rapido
+        ' ContadorRapido:
+
+        UpdateProgressBar("Lendo IO Contador Rapido...")
+        Do
+            linha = file.ReadLine()
+        Loop Until file.EndOfStream Or InStr(linha, "ContadorRapido:") > 0
+        nFone = 1
+        Do
+            linha = file.ReadLine()
+            If Not file.EndOfStream And linha = "" Then Continue Do
+            If linha = "Pulso:" Then GoTo EndContadorRapido
+            linha = removenull(linha)
+            ' ContadorRapido is a pair of lines: the first is a message index and the second is
+            ' its counter. An index outside 1 to 32 means the counter is ignored.
+            If nFone = 1 Then
+                ufi32 = Val(linha)
+            ElseIf nFone = 2 Then
+                If ufi32 > 0 And ufi32 <= 32 Then
+                    MSG.m_nCtr(ufi32) = CLng(linha)
+                End If
+            End If
+            nFone += 1
+            If nFone > 2 Then GoTo EndContadorRapido
+        Loop
+EndContadorRapido:
+
+        ' Salva pulsos
+        ' Pulso:
+
+        UpdateProgressBar("Lendo IO Pulsos...")
+        Do
+            linha = file.ReadLine()
+        Loop Until file.EndOfStream Or InStr(linha, "Pulso:") > 0
+        ufi32 = 1
+        Do
+            linha = file.ReadLine()
+            If Not file.EndOfStream And linha = "" Then Continue Do
+            If linha = "DXQ:" Then GoTo EndPulso
+
+            linha = removenull(linha)
+            MSG.m_nPulso(ufi32) = CLng(linha)
+            ufi32 += 1
+            If ufi32 > 32 Then GoTo EndPulso
+        Loop
+EndPulso:
+
+        'Salva Strings de acesso ao Modem a serem executadas
+        ' DXQ:
+        UpdateProgressBar("Lendo DXQ...")
+        file.BaseStream.Seek(0, SeekOrigin.Begin)
+        file = FindBin(file, "DXQ:")
+GET_DXQ: nCont = file.Read
+        If file.EndOfStream Or nCont = 4 Then GoTo EndGetDxq
+        GoTo GET_DXQ
+EndGetDxq:
+        nCont = file.Read
+        ' Busca as respostas dentro de DXA
+        UpdateProgressBar("Lendo DXA...")
+        file.BaseStream.Seek(0, SeekOrigin.Begin)
+        Do
+            linha = file.ReadLine()
+        Loop Until file.EndOfStream Or InStr(linha, "DXA:") > 0
+GET_DXA:
+        linha = file.ReadLine()
+        If Not file.EndOfStream And linha = "" Then GoTo GET_DXA
+        ' DXA ends at "OK" followed by characters 2 and 1, with or without a trailing space, or at
+        ' the end of the file.
+        If linha = "OK" & Chr(2) & Chr(1) Or file.EndOfStream Or linha = "OK" & Chr(2) & Chr(1) & " " Then GoTo End_DXA
+        GoTo GET_DXA
+
+        ' Fecha o arquivo temporario e atualiza a tela
+End_DXA:
+        UpdateProgressBar("Concluido...")
+        file.Close()
+        CloseProgressBar()
+        ' The received file is deleted after it has been parsed, so the next read needs a new
+        ' file.
+        If IO.File.Exists(strFile) Then IO.File.Delete(strFile)
+        Exit Sub
+
+ErrLer_temp:
+        file.Close()
+        MsgBox("Erro " & Err.Number & ", " & Err.Description, MsgBoxStyle.Critical, "Erro")
+        Resume Next
+    End Sub
+
+    Private Sub DesmontaStringDx()
+        On Error GoTo ErrDesmontaStringDx
+
+        Dim st As String
+        Dim nfone As Byte
+        Dim nBuffer As Long
+        Dim st1, st2 As Integer
+
+        ' This walks slots 1 to contMsg in order. contMsg is the number of non-blank SMS lines,
+        ' not their positions, so a blank slot in the middle shifts which serial records are
+        ' decoded.
+        For nfone = 1 To contMsg
+            st = MSG.m_strMsgSerial(nfone)
+            MSG.m_nCjDx(nfone) = 0
+            ' Mid past the end of a short record returns "", and Asc("") raises an error. The
+            ' handler then ends the loop, and the remaining slots keep their old values.
+            If Asc(Mid(st, 4, 1)) = 32 Then
+                MSG.m_nEndDx(nfone) = 0
+            ElseIf Asc(Mid(st, 4, 1)) <= 256 Then
+                MSG.m_nEndDx(nfone) = CByte(Asc(Mid(st, 4, 1)))
+            Else
+                MSG.m_nEndDx(nfone) = 0
+            End If
+            ' Position 5 selects the origin: space or 0 means Celular, 12 means DxNet, and
+            ' anything else clears it. An origin already set to IO by the input sections is kept.
+            If Asc(Mid(st, 5, 1)) = 32 Or Asc(Mid(st, 5, 1)) = 0 Then
+                If MSG.m_strOrigem(nfone) <> "IO" Then MSG.m_strOrigem(nfone) = "Celular"
+            ElseIf Asc(Mid(st, 5, 1)) = 12 Then
+                If MSG.m_strOrigem(nfone) <> "IO" Then MSG.m_strOrigem(nfone) = "DxNet"
+            Else
+                MSG.m_strOrigem(nfone) = ""
+            End If
+            ' The destination is the opposite side of the origin, unless it was already set to IO.
+            If MSG.m_strOrigem(nfone) = "DxNet" Then
+                If MSG.m_strDestino(nfone) <> "IO" Then MSG.m_strDestino(nfone) = "Celular"
+            ElseIf MSG.m_strOrigem(nfone) = "Celular" Then
+                If MSG.m_strDestino(nfone) <> "IO" Then MSG.m_strDestino(nfone) = "DxNet"
+            End If
+            If Asc(Mid(st, 8, 1)) = 32 Then
+                st1 = 0
+            Else
+                st1 = Asc(Mid(st, 8, 1))
+            End If
+            If Asc(Mid(st, 9, 1)) = 32 Then
+                st2 = 0
+            Else
+                st2 = Asc(Mid(st, 9, 1))
+            End If
+            ' Positions 8 and 9 form a 16-bit value, low byte first, with spaces counted as zero.
+            ' For example, codes 10 and 1 give 10 + 256 = 266, which is above 256 and is stored as
+            ' 0.
+            nBuffer = st1 + (st2 * 256)
+            If nBuffer <= 256 Then
+                MSG.m_nVariavel(nfone) = CByte(nBuffer)
+            Else
+                MSG.m_nVariavel(nfone) = 0
+            End If
+            If Asc(Mid(st, 10, 1)) = 32 Then
+                st1 = 0
+            Else
+                st1 = Asc(Mid(st, 10, 1))
+            End If
+            If Asc(Mid(st, 11, 1)) = 32 Then
+                st2 = 0
+            Else
+                st2 = Asc(Mid(st, 11, 1))
+            End If
+            ' Positions 10 and 11 use the same low-byte-first rule as positions 8 and 9.
+            nBuffer = st1 + (st2 * 256)
+            If nBuffer <= 256 Then
+                MSG.m_nValor(nfone) = CByte(nBuffer)
+            Else
+                MSG.m_nValor(nfone) = 0
+            End If
+        Next
+
+        Exit Sub
+ErrDesmontaStringDx:
+        MsgBox("Erro " & Err.Number & ", " & Err.Description, MsgBoxStyle.Critical, "Erro")
+    End Sub
+
+    ''' <summary>
+    ''' The same reader is returned, positioned just after the first line that contains str, or at
+    ''' the end of the file if no line does.
+    ''' </summary>
+    Private Function FindBin(file As StreamReader, str As String) As StreamReader
+        Dim linha As String
+        Do
+            linha = file.ReadLine()
+        Loop Until file.EndOfStream Or InStr(linha, str) > 0
+        Return file
+    End Function
+
+    Private Sub tsmSalvarComo_Click(sender As Object, e As EventArgs) Handles tsmSalvarComo.Click
+        On Error Resume Next
+
+        SaveFileDialog1.InitialDirectory = FileIO.SpecialDirectories.MyDocuments
+        If m_strPath <> "" Then
+            ' Only the file name after the last backslash is offered, and the folder comes from
+            ' InitialDirectory.
+            Dim filename As String = Mid(m_strPath, InStrRev(m_strPath, "\") + 1)
+            SaveFileDialog1.FileName = filename
+        Else
+            ' When there is no current path, the name box shows the extension pattern.
+            SaveFileDialog1.FileName = "*.gsd"
+        End If
+        SaveFileDialog1.Filter = "QuareLix Files (*.gsd)|*.gsd"
+        If (SaveFileDialog1.ShowDialog() = DialogResult.OK) Then
+            m_strPath = SaveFileDialog1.FileName
+            GSDSalva(m_strPath)
+        Else
+            GoTo ErrtsmSalvarComo_Click
+        End If
+        Exit Sub
+ErrtsmSalvarComo_Click:
+        MsgBox("Erro " & Err.Number & ", " & Err.Description, MsgBoxStyle.Critical, "Erro")
+    End Sub
+
+    Private Sub tsmStop_Click(sender As Object, e As EventArgs) Handles tsmStop.Click
+        frmPin.txtPin.Text = My.Settings.PIN
+        If frmPin.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+            ' The PIN is saved before the port is opened, so it is kept even when the port is
+            ' busy.
+            My.Settings.PIN = frmPin.txtPin.Text
+            OpenProgressBar("Gravando configuração...", 2)
+            If OpenPort() Then
+                UpdateProgressBar("Colocando em execução...")
+                EnviaComando(My.Settings.PIN, "RUN", "0")
+                UpdateProgressBar("Fechando porta serial...")
+                CloseProgressBar()
+                ClosePort()
+            Else
+                MsgBox("Porta Serial esta em uso por outro aplicativo.", , )
+                frmProgressBar.Close()
+            End If
+        End If
+
+    End Sub
+
+End Class

@@ -1,0 +1,245 @@
+Imports System.IO
+Imports System.Threading
+Partial Public Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Private Sub tsmAlteraSenha_Click(sender As Object, e As EventArgs) Handles tsmAlteraSenha.Click
+        Dim nRes As Integer
+        Dim nAux As Integer
+        frmPin.txtPin.Text = My.Settings.PIN
+        nRes = frmPin.ShowDialog(Me)
+        If nRes = Windows.Forms.DialogResult.OK Then
+            ' The new PIN is stored in settings before the port is opened, so it stays saved even
+            ' when the port turns out to be busy.
+            My.Settings.PIN = frmPin.txtPin.Text
+            OpenProgressBar("Gravando configuração...", 2)
+
+            If OpenPort() Then
+                UpdateProgressBar("Alterando senha...")
+                EnviaComando(My.Settings.PIN, "PIN", My.Settings.PIN)
+                UpdateProgressBar("Fechando porta serial...")
+                CloseProgressBar()
+                ClosePort()
+            Else
+                MsgBox("Porta Serial esta em uso por outro aplicativo.")
+                frmProgressBar.Close()
+                Exit Sub
+            End If
+
+        End If
+
+    End Sub
+
+    Private Sub tsmReset_Click(sender As Object, e As EventArgs) Handles tsmReset.Click
+        Dim nRes As Integer
+        Dim nAux As Integer
+        Dim strCom As String
+
+        nRes = MsgBox("Tem certeza que quer resetar sua senha? ", vbQuestion + vbCritical + vbYesNo)
+        If nRes = vbNo Then
+            Exit Sub
+        End If
+
+        frmPin.txtPin.Text = My.Settings.PIN
+        nRes = frmPin.ShowDialog(Me)
+        If nRes = Windows.Forms.DialogResult.OK Then
+            ' The new PIN is stored in settings before the port is opened, so it stays saved even
+            ' when the port turns out to be busy.
+            My.Settings.PIN = frmPin.txtPin.Text
+            OpenProgressBar("Gravando configuração...", 2)
+
+            If OpenPort() Then
+
+                UpdateProgressBar("Apagando senha anterior...")
+                ' The reset string is written straight to the port rather than through
+                ' EnviaComando, and the one-second pause keeps it apart from the PIN command sent
+                ' next.
+                SerialPort1.Write("RESET_1112")
+                Thread.Sleep(1000)
+                UpdateProgressBar("Gravando nova senha...")
+                EnviaComando(My.Settings.PIN, "PIN", My.Settings.PIN)
+                UpdateProgressBar("Fechando porta serial...")
+                CloseProgressBar()
+                ClosePort()
+
+            Else
+                MsgBox("Porta Serial esta em uso por outro aplicativo.")
+                frmProgressBar.Close()
+                Exit Sub
+            End If
+        End If
+
+    End Sub
+
+    Private Sub lvwMsg_SelectedIndexChanged_1(sender As Object, e As EventArgs) Handles lvwMsg.SelectedIndexChanged
+    End Sub
+
+    ''' <summary>
+    ''' Returns the input unchanged when it has no null characters; otherwise it copies the rest, so
+    ''' "AB" &amp; vbNullChar &amp; "C" gives "ABC".
+    ''' </summary>
+    Private Function removenull(ByVal strBuffer As String) As String
+        Dim strTemp As String
+        Dim I As Integer
+        If strBuffer.IndexOf(vbNullChar) <> -1 Then
+            strTemp = ""
+            For I = 0 To strBuffer.Length - 1
+                If strBuffer(I) <> vbNullChar Then strTemp = strTemp + strBuffer(I)
+            Next
+            removenull = strTemp
+        Else
+            removenull = strBuffer
+        End If
+    End Function
+    ''' <summary>
+    ''' Sections are written in a fixed order: Local, ListaTelefones, Nodos, Hardware, Protocolo,
+    ''' IO.
+    ''' </summary>
+    Private Function GSDSalva(ByVal pathaux As String) As Boolean
+        Dim m_nPort As Byte
+        Dim m_nLocal As Byte
+        Dim m_nBaud As Integer
+        Dim m_strLine As String
+        Dim FileWriter As StreamWriter
+        Dim i As Byte
+        Dim j As Byte
+
+        ' The old file is deleted first and the writer opens with append off, so each save
+        ' replaces the whole file.
+        If File.Exists(pathaux) Then File.Delete(pathaux)
+
+        FileWriter = My.Computer.FileSystem.OpenTextFileWriter(pathaux, False)
+
+
+        ' The version line holds Major.Minor.Revision only; the Build number is left out.
+        m_strLine = "Version: " & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Revision & vbCrLf & "[Local]"
+        FileWriter.WriteLine(m_strLine)
+        ' The file stores a rate index, not the rate itself. For example, "38400" is written as
+        ' "Baud:5", and any unlisted rate falls back to 2, the same index as "9600".
+        Select Case m_strBaudSerial
+            Case "1200"
+                m_nBaud = 0
+            Case "2400"
+                m_nBaud = 1
+            Case "9600"
+                m_nBaud = 2
+            Case "14400"
+                m_nBaud = 3
+            Case "19200"
+                m_nBaud = 4
+            Case "38400"
+                m_nBaud = 5
+            Case "56000"
+                m_nBaud = 6
+            Case "57600"
+                m_nBaud = 7
+            Case "115200"
+                m_nBaud = 8
+            Case Else
+                m_nBaud = 2
+        End Select
+        m_strLine = "Port: " & m_strPortaSerial & vbCrLf & "Baud:" & m_nBaud & vbCrLf & "ConjuntoLocal:0" & vbCrLf & "EnderecoLocal:0"
+        FileWriter.WriteLine(m_strLine)
+        m_strLine = "CSD:" & vbCrLf & "CSDReceive:" & vbCrLf & "CSDRetry:" & vbCrLf & "CSDRetryValue:" & vbCrLf & "CSDTimeout:" & vbCrLf & "CSDTimeoutValue:"
+        FileWriter.WriteLine(m_strLine)
+        m_strLine = "Indice:0" & vbCrLf & "TelefoneOperadora:" & m_strOperadora & vbCrLf & "[ListaTelefones]"
+        FileWriter.WriteLine(m_strLine)
+        m_strLine = ""
+        ' Phone slots 1 to 8 are read, so m_strTelefone must reach index 8. Empty slots are
+        ' skipped, so saved numbers lose their slot positions.
+        For i = 1 To 8
+            If m_strTelefone(i) <> "" Then m_strLine = m_strLine + m_strTelefone(i) & vbCrLf
+        Next
+        FileWriter.WriteLine(m_strLine)
+        m_strLine = "[Nodos]"
+        FileWriter.WriteLine(m_strLine)
+        For i = 0 To 31
+            ' The node label is padded to three digits, so node 7 becomes "007". MSG arrays are
+            ' read at i + 1 because nodes 0 to 31 map to entries 1 to 32.
+            m_strLine = "Nodo:" & Strings.Right("000" & i, 3) & vbCrLf & "Origem:" & MSG.m_strOrigem(i + 1) & vbCrLf & "Conjunto:" & MSG.m_nCjDx(i + 1) & vbCrLf & "Endereco:" & MSG.m_nEndDx(i + 1) & vbCrLf & "Var:" & MSG.m_nVariavel(i + 1) & vbCrLf & "Value:" & MSG.m_nValor(i + 1)
+            FileWriter.WriteLine(m_strLine)
+
+            m_strLine = "VarPos:0" & vbCrLf & "LinA1:" & MSG.m_nA1(i + 1) & vbCrLf & "LinA2:" & MSG.m_nA2(i + 1) & vbCrLf & "LinBB:" & MSG.m_nBB(i + 1) & vbCrLf & "LinPt:" & MSG.m_strPt(i + 1) & vbCrLf & "SMS:" & MSG.m_strMsg(i + 1)
+            FileWriter.WriteLine(m_strLine)
+            m_strLine = "Permissoes:"
+            For j = 1 To 8
+                ' Each flag is written as 1 or 0 followed by a comma, so the line ends with a
+                ' trailing comma.
+                m_strLine = m_strLine & IIf(MSG.getCheckAt(i + 1, j), 1, 0) & ","
+            Next
+            FileWriter.WriteLine(m_strLine)
+        Next
+
+        m_nPort = 5
+        m_strLine = vbCrLf & "[Hardware]" & vbCrLf & m_nPort & vbCrLf
+        FileWriter.WriteLine(m_strLine)
+
+        m_nLocal = 200
+        m_strLine = vbCrLf & "[Protocolo]" & vbCrLf & m_nLocal & vbCrLf
+        FileWriter.WriteLine(m_strLine)
+
+        m_strLine = "[IO]"    ' Para verificar alteracoes na versao deste arquivo
+        FileWriter.WriteLine(m_strLine)
+
+        ' Output lines are written per message, each holding four flags, one per output.
+        For i = 1 To 32
+            m_strLine = "Destino:" & MSG.m_strDestino(i)
+            FileWriter.WriteLine(m_strLine)
+
+            m_strLine = "Saida Liga:"
+            For j = 1 To 4
+                m_strLine = m_strLine & IIf(MSG.getCheckAtOutOn(i, j), 1, 0) & ","
+            Next
+            FileWriter.WriteLine(m_strLine)
+
+            m_strLine = "Saida Desliga:"
+            For j = 1 To 4
+                m_strLine = m_strLine & IIf(MSG.getCheckAtOutOff(i, j), 1, 0) & ","
+            Next
+            FileWriter.WriteLine(m_strLine)
+        Next
+
+        ' Input lines are laid out the other way round from output lines. There is one line per
+        ' input (1 to 4), each holding 32 flags, one per message.
+        For j = 1 To 4
+            m_strLine = "Entrada Liga:"
+            For i = 1 To 32
+                m_strLine = m_strLine & IIf(MSG.getCheckAtInOn(i, j), 1, 0) & ","
+            Next
+            FileWriter.WriteLine(m_strLine)
+
+            m_strLine = "Entrada Desliga:"
+            For i = 1 To 32
+                m_strLine = m_strLine & IIf(MSG.getCheckAtInOff(i, j), 1, 0) & ","
+            Next
+            FileWriter.WriteLine(m_strLine)
+        Next
+
+        For j = 1 To 4
+            m_strLine = "Conta Pulsos:"
+            For i = 1 To 32
+                m_strLine += CStr(MSG.getConta(i, j)) & ","
+            Next
+            FileWriter.WriteLine(m_strLine)
+        Next
+
+        m_strLine = "Ctr:"
+        For i = 1 To 32
+            m_strLine += CStr(MSG.m_nCtr(i)) & ","
+        Next
+        FileWriter.WriteLine(m_strLine)
+
+        m_strLine = "Pulso:"
+        For i = 1 To 32
+            m_strLine += CStr(MSG.m_nPulso(i)) & ","
+        Next
+        FileWriter.WriteLine(m_strLine)
+
+        FileWriter.Close()
+
+        Return True
+
+    End Function
+
+
+End Class
