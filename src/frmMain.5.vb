@@ -171,11 +171,11 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Button3_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button3.Click
         frmIndices.ShowDialog(Me)
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Button5_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button5.Click
         frmIndices.ShowDialog(Me)
     End Sub
 

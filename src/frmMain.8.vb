@@ -71,7 +71,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub lvwMsg_SelectedIndexChanged_1(sender As Object, e As EventArgs) Handles lvwMsg.SelectedIndexChanged
+    Private Sub lvwMsg_SelectedIndexChanged_1(sender As Object, e As EventArgs) Handles MessageList.SelectedIndexChanged
     End Sub
 
     ''' <summary>

@@ -1,0 +1,3 @@
+Public Class frmDebug
+
+End Class

@@ -1,0 +1,3 @@
+Public Class frmEditaTelefone
+
+End Class

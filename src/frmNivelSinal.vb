@@ -1,0 +1,3 @@
+Public Class frmNivelSinal
+
+End Class

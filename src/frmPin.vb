@@ -1,0 +1,3 @@
+Public Class frmPin
+
+End Class

@@ -1,0 +1,3 @@
+Public Class frmProgressBar
+
+End Class
