@@ -246,9 +246,10 @@ Partial Public Class frmMain
 
                 UpdateProgressBar("Gravando LIN" & Format(c, "00") & "...")
 
-                ' The three values are each formatted as "+000" and joined by spaces. posPT's
+                ' The three values are each formatted as a sign and three digits ("+000;-000", so
+                ' a negative value keeps the width) and joined by spaces. posPT's
                 ' decimal-position code follows them.
-                If Not EnviaComando(My.Settings.PIN, "LIN" & Format(c, "00"), Format(MSG.m_nA1(c), "+000") & " " & Format(MSG.m_nA2(c), "+000") & " " & Format(MSG.m_nBB(c), "+000") & " " & posPT(c)) Then
+                If Not EnviaComando(My.Settings.PIN, "LIN" & Format(c, "00"), Format(MSG.m_nA1(c), "+000;-000") & " " & Format(MSG.m_nA2(c), "+000;-000") & " " & Format(MSG.m_nBB(c), "+000;-000") & " " & posPT(c)) Then
                     CloseProgressBar()
                     ClosePort()
                     MsgBox("Erro na configuração do TelviZa")

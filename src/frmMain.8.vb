@@ -46,7 +46,7 @@ Partial Public Class frmMain
             ' The new PIN is stored in settings before the port is opened, so it stays saved even
             ' when the port turns out to be busy.
             My.Settings.PIN = frmPin.txtPin.Text
-            OpenProgressBar("Gravando configuração...", 2)
+            OpenProgressBar("Gravando configuração...", 3)
 
             If OpenPort() Then
 

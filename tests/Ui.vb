@@ -17,9 +17,9 @@ Public Class Ui
 
     Public Shared Sub Run(ByVal body As Action(Of Ui))
         Dim failure As Exception = Nothing
+        Dim ui As New Ui()
         Dim t As New Thread(
             Sub()
-                Dim ui As New Ui()
                 Dim timer As New System.Windows.Forms.Timer() With {.Interval = 50}
                 AddHandler timer.Tick, AddressOf ui.Tick
                 timer.Start()
@@ -35,8 +35,9 @@ Public Class Ui
                 End Try
             End Sub)
         t.SetApartmentState(ApartmentState.STA)
+        t.IsBackground = True
         t.Start()
-        t.Join()
+        If Not t.Join(TimeSpan.FromMinutes(3)) Then Throw New TimeoutException("Still running; messages so far: " & String.Join(" | ", ui.Messages))
         If failure IsNot Nothing Then Throw New Exception(failure.ToString(), failure)
     End Sub
 
@@ -54,10 +55,17 @@ Public Class Ui
     End Function
 
     Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
-        m_handled.RemoveWhere(Function(f) f.IsDisposed OrElse Not f.Visible)
         Dim dialog As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso f.Modal AndAlso Not m_handled.Contains(f))
         If dialog Is Nothing Then Exit Sub
+        ' Answered once each time it is shown: a dialog can be shown again before the next tick.
         m_handled.Add(dialog)
+        Dim hidden As EventHandler = Nothing
+        hidden = Sub(s, ev)
+                     If dialog.Visible Then Exit Sub
+                     m_handled.Remove(dialog)
+                     RemoveHandler dialog.VisibleChanged, hidden
+                 End Sub
+        AddHandler dialog.VisibleChanged, hidden
         Dim text As String = CStr(Field(dialog, "msgbox_text"))
         If text IsNot Nothing Then
             Messages.Add(text)

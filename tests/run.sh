@@ -12,4 +12,4 @@ if [ -n "$need" ]; then
   DEBIAN_FRONTEND=noninteractive apt-get install -y -qq $need >/dev/null
 fi
 export MONO_IOMAP=all
-xvfb-run -a -s "-screen 0 1024x768x24" dotnet test tests/ElvaFen.Tests.vbproj
+xvfb-run -a -s "-screen 0 1024x768x24" bash stubs/with-device.sh dotnet test tests/ElvaFen.Tests.vbproj "$@"
