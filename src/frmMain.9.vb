@@ -76,6 +76,7 @@ Partial Public Class frmMain
         m_strOperadora = Mid(Str, posDosPontos + 1)
 
         objFile.BaseStream.Seek(0, SeekOrigin.Begin)
+        objFile.DiscardBufferedData()
         Do
             Str = objFile.ReadLine
         Loop While objFile.EndOfStream = False And (InStr(Str, "[Hardware]") <= 0)
@@ -86,6 +87,7 @@ Partial Public Class frmMain
         End If
 
         objFile.BaseStream.Seek(0, SeekOrigin.Begin)
+        objFile.DiscardBufferedData()
         Do
             Str = objFile.ReadLine
         Loop While objFile.EndOfStream = False And (InStr(Str, "[Protocolo]") <= 0)
@@ -96,6 +98,7 @@ Partial Public Class frmMain
         End If
 
         objFile.BaseStream.Seek(0, SeekOrigin.Begin)
+        objFile.DiscardBufferedData()
         Do
             Str = objFile.ReadLine
         Loop While objFile.EndOfStream = False And (InStr(Str, "[ListaTelefones]") <= 0)
@@ -199,6 +202,7 @@ Partial Public Class frmMain
         Loop
 
         objFile.BaseStream.Seek(0, SeekOrigin.Begin)
+        objFile.DiscardBufferedData()
         Do
             Str = objFile.ReadLine
         Loop While objFile.EndOfStream = False And (InStr(Str, "[IO]") <= 0)
@@ -301,6 +305,7 @@ Partial Public Class frmMain
         End If
 
         objFile.BaseStream.Seek(0, SeekOrigin.Begin)
+        objFile.DiscardBufferedData()
         Do
             Str = objFile.ReadLine
         Loop While objFile.EndOfStream = False And (InStr(Str, "Ctr:") <= 0)
@@ -326,10 +331,11 @@ Partial Public Class frmMain
         End If
 
         objFile.BaseStream.Seek(0, SeekOrigin.Begin)
+        objFile.DiscardBufferedData()
         Do
             Str = objFile.ReadLine
         Loop While objFile.EndOfStream = False And (InStr(Str, "Pulso:") <= 0)
-        If (objFile.EndOfStream = False) Then
+        If (InStr(Str, "Pulso:") > 0) Then
             posDosPontos = 1
             K = 1
             Do

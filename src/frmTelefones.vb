@@ -83,6 +83,7 @@ Public Class frmTelefones
                 ElseIf AbreTelefone(My.Settings.totalTelefones + 1) Then
                     My.Settings.totalTelefones = My.Settings.totalTelefones + 1
                 End If
+                Call fillTelefones()
             End With
         End If
     End Sub

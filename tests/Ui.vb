@@ -14,6 +14,7 @@ Public Class Ui
     Public ReadOnly Replies As New Queue(Of DialogResult)
     Private ReadOnly m_answers As New Queue(Of Action(Of Form))
     Private ReadOnly m_handled As New HashSet(Of Form)
+    Private m_failure As Exception
 
     Public Shared Sub Run(ByVal body As Action(Of Ui))
         Dim failure As Exception = Nothing
@@ -25,8 +26,9 @@ Public Class Ui
                 timer.Start()
                 Try
                     body(ui)
+                    failure = ui.m_failure
                 Catch ex As Exception
-                    failure = ex
+                    failure = If(ui.m_failure, ex)
                 Finally
                     timer.Dispose()
                     For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
@@ -55,7 +57,7 @@ Public Class Ui
     End Function
 
     Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
-        Dim dialog As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso f.Modal AndAlso Not m_handled.Contains(f))
+        Dim dialog As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) Not f.InvokeRequired AndAlso f.Visible AndAlso f.Modal AndAlso Not m_handled.Contains(f))
         If dialog Is Nothing Then Exit Sub
         ' Answered once each time it is shown: a dialog can be shown again before the next tick.
         m_handled.Add(dialog)
@@ -78,8 +80,16 @@ Public Class Ui
             dialog.DialogResult = reply
         ElseIf m_answers.Count > 0 Then
             ' Run outside the tick, so that a dialog the handler opens is answered in turn.
+            ' A handler's failure ends its dialog and fails the test once the body is done.
             Dim handler As Action(Of Form) = m_answers.Dequeue()
-            dialog.BeginInvoke(Sub() handler(dialog))
+            dialog.BeginInvoke(Sub()
+                                   Try
+                                       handler(dialog)
+                                   Catch ex As Exception
+                                       If m_failure Is Nothing Then m_failure = ex
+                                       dialog.DialogResult = DialogResult.Cancel
+                                   End Try
+                               End Sub)
         End If
     End Sub
 
