@@ -50,9 +50,12 @@ Public Class FormTests
                 Assert.Equal(3, Global.ElvaFen.My.MySettings.Default.totalTelefones)
 
                 ' Cancel leaves the numbers as they were; a row edited in place is not copied back.
+                ' With eight numbers counted, Adiciona opens nothing.
                 ui.Answer(Sub(f)
                               Dim dlg As frmTelefones = DirectCast(f, frmTelefones)
                               Assert.Equal("1=5559999", Listed(dlg)(0))
+                              Global.ElvaFen.My.MySettings.Default.totalTelefones = 8
+                              dlg.btnAdiciona.PerformClick()
                               SelectRow(dlg, 4)
                               Ui.Invoke(dlg.lvwTelefones, "OnDoubleClick", EventArgs.Empty)
                               dlg.btnCancel.PerformClick()
