@@ -31,7 +31,7 @@ Public Class Ui
                     failure = If(ui.m_failure, ex)
                 Finally
                     timer.Dispose()
-                    For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                    For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) Not x.InvokeRequired).ToList()
                         f.Dispose()
                     Next
                 End Try
