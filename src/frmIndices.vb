@@ -103,7 +103,7 @@ Erro:
             SerialPort1.ReadTimeout = 3000
             SerialPort1.WriteTimeout = 1000
 
-            If SerialPort1.PortName = Nothing Then
+            If My.Settings.SerialPort = Nothing Then
                 MsgBox("Porta serial nao configurada!")
                 OpenPort = False
                 Exit Function

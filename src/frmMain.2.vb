@@ -103,7 +103,7 @@ Partial Public Class frmMain
             SerialPort1.WriteTimeout = 1000 ' 1s de timeout
 
             'Verifica se a porta serial esta configurada
-            If SerialPort1.PortName = "" Then
+            If My.Settings.SerialPort = "" Then
                 MsgBox("Porta serial nao configurada!")
                 frmProgressBar.Close()
                 Exit Sub

@@ -306,6 +306,8 @@ Partial Public Class frmMain
             End If
 
 
+        Else
+            frmProgressBar.Close()
         End If
         ClosePort()
     End Sub
@@ -384,8 +386,8 @@ Partial Public Class frmMain
             calccks(LoByte(MSG.m_nVariavel(i)))
             MontaStringDx = MontaStringDx & Chr(HiByte(MSG.m_nVariavel(i)))
             calccks(HiByte(MSG.m_nVariavel(i)))
-            MontaStringDx = MontaStringDx & Chr(LoByte(i))
-            calccks(LoByte(i))
+            MontaStringDx = MontaStringDx & Chr(LoByte(MSG.m_nValor(i)))
+            calccks(LoByte(MSG.m_nValor(i)))
             MontaStringDx = MontaStringDx & Chr(HiByte(MSG.m_nValor(i)))
             calccks(HiByte(MSG.m_nValor(i)))
             MontaStringDx = MontaStringDx & Chr(LoByte(Checksum))

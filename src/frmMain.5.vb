@@ -24,7 +24,7 @@ Partial Public Class frmMain
             SerialPort1.ReadTimeout = 3000
             SerialPort1.WriteTimeout = 1000
 
-            If SerialPort1.PortName = "" Then
+            If My.Settings.SerialPort = "" Then
                 MsgBox("Porta serial nao configurada!")
                 Return False
             End If

@@ -411,6 +411,7 @@ Erro_Handler:
 
             Catch ex As Exception
                 ClosePort()
+                frmProgressBar.Close()
                 MsgBox("Exception. Erro ao enviar comando para o equipamento.")
                 Return False
             End Try
@@ -452,17 +453,20 @@ Erro_Handler:
                 Catch ex As ObjectDisposedException
                     ClosePort()
                     outFile.Close()
+                    frmProgressBar.Close()
                     MsgBox("RX: Object Disposed Exception")
                     Return False
                 Catch ex As IOException
                     ClosePort()
                     outFile.Close()
+                    frmProgressBar.Close()
                     MsgBox("RX: IO Exception")
                     Return False
                 Catch ex As Exception
 
                     ClosePort()
                     outFile.Close()
+                    frmProgressBar.Close()
                     MsgBox("RX: Exception")
                     Return False
                 End Try
@@ -479,6 +483,8 @@ Erro_Handler:
             DesmontaStringDx()
 
             lvwMsgFillAll()
+        Else
+            frmProgressBar.Close()
         End If
 
     End Function

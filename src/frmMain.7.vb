@@ -20,7 +20,7 @@ Partial Public Class frmMain
 
         strFile = FileIO.SpecialDirectories.MyDocuments + "\rxtelviza.txt"
         Dim file As New StreamReader(strFile, System.Text.Encoding.UTF8, False, 4096)
-        ' contMsg must start at zero because it is counted up again on every read.
+        ' contMsg must start at zero because it is set again on every read.
         contMsg = 0
         ' Busca os telefones dentro de FONES
         UpdateProgressBar("Lendo arquivo...")
@@ -42,6 +42,7 @@ Partial Public Class frmMain
         Loop
 EndFones:
         file.BaseStream.Seek(0, SeekOrigin.Begin)
+        file.DiscardBufferedData()
         ' Busca as permissoes dentro de P1-P8
         ' Lê os bits do dword e preenche P1-P8 de acordo
         ' P1=bits 1-4 b0 = fone 1, b1=fone2, ... b31=fone 32
@@ -82,6 +83,7 @@ EndPermissoes:
         ' Busca as mensagens dentro de SMS
         UpdateProgressBar("Lendo SMS...")
         file.BaseStream.Seek(0, SeekOrigin.Begin)
+        file.DiscardBufferedData()
         Do
             linha = file.ReadLine()
         Loop Until file.EndOfStream Or InStr(linha, "SMS:") > 0
@@ -90,9 +92,9 @@ EndPermissoes:
             linha = file.ReadLine()
             If Not file.EndOfStream And linha = "" Then Continue Do
             If linha = "MSG:" Then Exit Do
-            ' Lines that are empty or a single space fill their slot but are not counted in
-            ' contMsg.
-            If linha <> "" And linha <> " " Then contMsg = contMsg + 1
+            ' Lines that are empty or a single space fill their slot; contMsg ends at the last
+            ' slot that holds a message.
+            If linha <> "" And linha <> " " Then contMsg = nFone
             MSG.m_strMsg(nFone) = linha
             nFone += 1
             If nFone > 32 Then GoTo EndSMS
@@ -107,6 +109,7 @@ EndSMS:
         Dim nBuffer As Byte
         status = 0
         file.BaseStream.Seek(0, SeekOrigin.Begin)
+        file.DiscardBufferedData()
         Do
             linha = file.ReadLine()
         Loop Until file.EndOfStream Or InStr(linha, "MSG:") > 0
@@ -155,6 +158,7 @@ EndSMS:
 
         file.BaseStream.Seek(0, SeekOrigin.Begin)
         file.BaseStream.Seek(0, SeekOrigin.Begin)
+        file.DiscardBufferedData()
         Do
             linha = file.ReadLine()
         Loop Until file.EndOfStream Or InStr(linha, "NUM:") > 0
@@ -163,6 +167,8 @@ PRODUCT_ID:
         linha = file.ReadLine()
         If Not file.EndOfStream And linha = "" Then GoTo PRODUCT_ID
         If linha = "OTL:" Then GoTo OPERATION_PARAMETERS
+        ' A file that ends with no OTL: after NUM: skips OTL and CSD and goes on at LIN.
+        If file.EndOfStream Then GoTo GET_POS2STRING
         If linha = "1" Then            ' Verifica modelo antigo, até 1.36
 
         End If
@@ -172,6 +178,7 @@ PRODUCT_ID:
 OPERATION_PARAMETERS:
         UpdateProgressBar("Lendo OTL...")
         file.BaseStream.Seek(0, SeekOrigin.Begin)
+        file.DiscardBufferedData()
         file = FindBin(file, "OTL:")
 GET_OTL:
         linha = file.ReadLine()
@@ -184,6 +191,7 @@ GET_OTL:
 CSD2STRING:
         UpdateProgressBar("Lendo CSD...")
         file.BaseStream.Seek(0, SeekOrigin.Begin)
+        file.DiscardBufferedData()
         Do
             linha = file.ReadLine()
         Loop Until file.EndOfStream Or InStr(linha, "CSD:") > 0
@@ -206,6 +214,7 @@ Get_CSD2STRING:
 GET_POS2STRING:
         UpdateProgressBar("Lendo LIN...")
         file.BaseStream.Seek(0, SeekOrigin.Begin)
+        file.DiscardBufferedData()
         Do
             linha = file.ReadLine()
         Loop Until file.EndOfStream Or InStr(linha, "LIN:") > 0
@@ -468,6 +477,7 @@ EndPulso:
         ' DXQ:
         UpdateProgressBar("Lendo DXQ...")
         file.BaseStream.Seek(0, SeekOrigin.Begin)
+        file.DiscardBufferedData()
         file = FindBin(file, "DXQ:")
 GET_DXQ: nCont = file.Read
         If file.EndOfStream Or nCont = 4 Then GoTo EndGetDxq
@@ -477,6 +487,7 @@ EndGetDxq:
         ' Busca as respostas dentro de DXA
         UpdateProgressBar("Lendo DXA...")
         file.BaseStream.Seek(0, SeekOrigin.Begin)
+        file.DiscardBufferedData()
         Do
             linha = file.ReadLine()
         Loop Until file.EndOfStream Or InStr(linha, "DXA:") > 0
@@ -499,9 +510,10 @@ End_DXA:
         Exit Sub
 
 ErrLer_temp:
-        file.Close()
+        If file IsNot Nothing Then file.Close()
+        frmProgressBar.Close()
         MsgBox("Erro " & Err.Number & ", " & Err.Description, MsgBoxStyle.Critical, "Erro")
-        Resume Next
+        Exit Sub
     End Sub
 
     Private Sub DesmontaStringDx()
@@ -512,9 +524,8 @@ ErrLer_temp:
         Dim nBuffer As Long
         Dim st1, st2 As Integer
 
-        ' This walks slots 1 to contMsg in order. contMsg is the number of non-blank SMS lines,
-        ' not their positions, so a blank slot in the middle shifts which serial records are
-        ' decoded.
+        ' This walks slots 1 to contMsg in order. contMsg is the last slot with a non-blank SMS
+        ' line, so blank slots before it are decoded too.
         For nfone = 1 To contMsg
             st = MSG.m_strMsgSerial(nfone)
             MSG.m_nCjDx(nfone) = 0
@@ -553,10 +564,10 @@ ErrLer_temp:
                 st2 = Asc(Mid(st, 9, 1))
             End If
             ' Positions 8 and 9 form a 16-bit value, low byte first, with spaces counted as zero.
-            ' For example, codes 10 and 1 give 10 + 256 = 266, which is above 256 and is stored as
+            ' For example, codes 10 and 1 give 10 + 256 = 266, which is above 255 and is stored as
             ' 0.
             nBuffer = st1 + (st2 * 256)
-            If nBuffer <= 256 Then
+            If nBuffer <= 255 Then
                 MSG.m_nVariavel(nfone) = CByte(nBuffer)
             Else
                 MSG.m_nVariavel(nfone) = 0
@@ -573,7 +584,7 @@ ErrLer_temp:
             End If
             ' Positions 10 and 11 use the same low-byte-first rule as positions 8 and 9.
             nBuffer = st1 + (st2 * 256)
-            If nBuffer <= 256 Then
+            If nBuffer <= 255 Then
                 MSG.m_nValor(nfone) = CByte(nBuffer)
             Else
                 MSG.m_nValor(nfone) = 0

@@ -9,12 +9,12 @@ Partial Public Class frmMain
         frmPin.txtPin.Text = My.Settings.PIN
         nRes = frmPin.ShowDialog(Me)
         If nRes = Windows.Forms.DialogResult.OK Then
-            ' The new PIN is stored in settings before the port is opened, so it stays saved even
-            ' when the port turns out to be busy.
-            My.Settings.PIN = frmPin.txtPin.Text
+            ' The new PIN is stored in settings only once the port is open, so a busy port
+            ' leaves the old one.
             OpenProgressBar("Gravando configuração...", 2)
 
             If OpenPort() Then
+                My.Settings.PIN = frmPin.txtPin.Text
                 UpdateProgressBar("Alterando senha...")
                 EnviaComando(My.Settings.PIN, "PIN", My.Settings.PIN)
                 UpdateProgressBar("Fechando porta serial...")
@@ -43,12 +43,12 @@ Partial Public Class frmMain
         frmPin.txtPin.Text = My.Settings.PIN
         nRes = frmPin.ShowDialog(Me)
         If nRes = Windows.Forms.DialogResult.OK Then
-            ' The new PIN is stored in settings before the port is opened, so it stays saved even
-            ' when the port turns out to be busy.
-            My.Settings.PIN = frmPin.txtPin.Text
+            ' The new PIN is stored in settings only once the port is open, so a busy port
+            ' leaves the old one.
             OpenProgressBar("Gravando configuração...", 3)
 
             If OpenPort() Then
+                My.Settings.PIN = frmPin.txtPin.Text
 
                 UpdateProgressBar("Apagando senha anterior...")
                 ' The reset string is written straight to the port rather than through

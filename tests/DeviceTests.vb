@@ -107,19 +107,78 @@ Public Class DeviceTests
             End Sub)
     End Sub
 
+    Private Shared Function ProgressShown() As Boolean
+        Return Application.OpenForms.OfType(Of frmProgressBar)().Any(Function(f) Not f.InvokeRequired AndAlso f.Visible)
+    End Function
+
     <Fact>
     Public Sub AShortPinOrAMissingPortStopsTheJob()
         Ui.Run(
             Sub(ui)
                 Dim frm As frmMain = Connected(ui)
                 Dim sent As Integer = DeviceLog().Length
+                Global.ElvaFen.My.MySettings.Default.PIN = "1234"
                 ui.Answer(Pin("123"))
                 frm.tsmGravar.PerformClick()
                 Global.ElvaFen.My.MySettings.Default.SerialPort = "/dev/no-such-port"
                 ui.Answer(Pin("1234"))
                 frm.tsmRun.PerformClick()
                 Assert.Equal({"Erro no PIN digitado", "Erro ao abrir Porta Serial!", "Porta Serial esta em uso por outro aplicativo."}, ui.Messages)
+
+                ' Gravar closes its progress window; a new PIN is not kept.
+                ui.Answer(Pin("1234"))
+                frm.tsmGravar.PerformClick()
+                Assert.False(ProgressShown())
+                ui.Answer(Pin("9999"))
+                frm.tsmAlteraSenha.PerformClick()
+                ui.Replies.Enqueue(DialogResult.Yes)
+                ui.Answer(Pin("9999"))
+                frm.tsmReset.PerformClick()
+                Assert.Equal("1234", Global.ElvaFen.My.MySettings.Default.PIN)
+
+                ' With no port set, Versão and Run say so.
+                ui.Messages.Clear()
+                Global.ElvaFen.My.MySettings.Default.SerialPort = ""
+                frm.tsmVersao.PerformClick()
+                Assert.False(ProgressShown())
+                ui.Answer(Pin("1234"))
+                frm.tsmRun.PerformClick()
+                Assert.Equal({"Porta serial nao configurada!", "Porta serial nao configurada!", "Porta Serial esta em uso por outro aplicativo."}, ui.Messages)
                 Assert.Equal(sent, DeviceLog().Length)
+            End Sub)
+    End Sub
+
+    ''' <summary>A short reply as the device's LTA gives it, each section with its count of lines.</summary>
+    Private Shared Function Reply(ByVal permissao As String, ByVal otl As String) As String
+        Dim lines As Func(Of Integer, String, String) = Function(n, v) String.Concat(Enumerable.Repeat(v & vbCrLf, n))
+        Return "Fones:" & vbCrLf & "5550001" & vbCrLf & "Permissoes:" & vbCrLf & permissao & vbCrLf & "SMS:" & vbCrLf & "Nivel" & vbCrLf &
+            "MSG:" & vbCrLf & lines(32, New String(" "c, 13)) & "NUM:" & vbCrLf & "0" & vbCrLf & otl & "LIN:" & vbCrLf & "+005 -003 +100 2" & vbCrLf &
+            "MSG:" & vbCrLf & "EntradaLiga:" & vbCrLf & "1" & vbCrLf & lines(3, "0") & "EntradaDesliga:" & vbCrLf & lines(4, "0") &
+            "SaidaLiga:" & vbCrLf & lines(32, "0") & "SaidaDesliga:" & vbCrLf & lines(32, "0") & "ContaPulsos:" & vbCrLf & lines(4, "0") &
+            "ContadorRapido:" & vbCrLf & lines(2, "0") & "Pulso:" & vbCrLf & "7" & vbCrLf &
+            "DXQ:" & vbCrLf & ChrW(1) & ChrW(4) & ChrW(0) & vbCrLf & "DXA:" & vbCrLf & "OK" & ChrW(2) & ChrW(1) & vbCrLf
+    End Function
+
+    <Fact>
+    Public Sub LerStopsAtAMissingOrBadReplyAndReadsOneWithoutOtl()
+        Ui.Run(
+            Sub(ui)
+                Dim frm As frmMain = ui.Main()
+                Dim msg As CMsg = DirectCast(Ui.Field(frm, "MSG"), CMsg)
+                Dim file As String = FileIO.SpecialDirectories.MyDocuments & "\rxtelviza.txt"
+                IO.File.Delete(file)
+                Ui.Invoke(frm, "ler_temp")
+                IO.File.WriteAllText(file, Reply("x", "OTL:" & vbCrLf & "222" & vbCrLf & "CSD:" & vbCrLf & "000 000 000" & vbCrLf))
+                Ui.Invoke(frm, "ler_temp")
+                Assert.Equal(2, ui.Messages.Count)
+                Assert.StartsWith("Erro 53,", ui.Messages(0))
+
+                ' A reply from an older device, with no OTL or CSD, is read to its end.
+                IO.File.WriteAllText(file, Reply("5", ""))
+                Ui.Invoke(frm, "ler_temp")
+                Assert.Equal(2, ui.Messages.Count)
+                Assert.Equal({5, -3, 100, 7}, {msg.m_nA1(1), msg.m_nA2(1), msg.m_nBB(1), msg.m_nPulso(1)})
+                Assert.True(msg.getCheckAt(3, 1) And msg.getCheckAtInOn(1, 1))
             End Sub)
     End Sub
 

@@ -18,8 +18,11 @@ Public Module Table
             msg.m_strOrigem(i) = "Celular"
             msg.m_strDestino(i) = "IO"
             msg.m_nEndDx(i) = i Mod 16
-            msg.m_nVariavel(i) = i
-            msg.m_strMsg(i) = "Alarme " & Format(i, "00") & " nivel # fora da faixa"
+            ' A variable or value of 32, a space, reads back as 0.
+            msg.m_nVariavel(i) = i Mod 32
+            msg.m_nValor(i) = 40 + i
+            ' Slot 3 holds no message, as a blank line of the device's reply does.
+            msg.m_strMsg(i) = If(i = 3, " ", "Alarme " & Format(i, "00") & " nivel # fora da faixa")
             msg.m_nA1(i) = i
             msg.m_nA2(i) = -3 * i
             msg.m_nBB(i) = 100 + i
@@ -42,8 +45,8 @@ Public Module Table
     End Sub
 
     ''' <summary>
-    ''' Checks that frmMain holds the table Fill made; with all, also the fields that only a file
-    ''' keeps (origin, destination, field-bus address, variable and value).
+    ''' Checks that frmMain holds the table Fill made; with all, also the origin and destination,
+    ''' which only a file keeps.
     ''' </summary>
     Public Sub AssertSame(ByVal frm As frmMain, ByVal all As Boolean)
         Dim expected As New frmMain()
@@ -52,7 +55,8 @@ Public Module Table
         Dim a As CMsg = DirectCast(Ui.Field(frm, "MSG"), CMsg)
         Assert.Equal(expected.m_strTelefone, frm.m_strTelefone)
         For i As Integer = 1 To 32
-            Assert.Equal(e.m_strMsg(i), a.m_strMsg(i))
+            ' A blank message may come back as "" or " ".
+            Assert.Equal(e.m_strMsg(i).Trim(), a.m_strMsg(i).Trim())
             Assert.Equal({e.m_nA1(i), e.m_nA2(i), e.m_nBB(i)}, {a.m_nA1(i), a.m_nA2(i), a.m_nBB(i)})
             Assert.Equal(e.m_strPt(i), a.m_strPt(i))
             Assert.Equal(e.m_nPulso(i), a.m_nPulso(i))
@@ -65,8 +69,9 @@ Public Module Table
             Assert.Equal(e.m_nConta(i), a.m_nConta(i))
             If all Then
                 Assert.Equal({e.m_strOrigem(i), e.m_strDestino(i)}, {a.m_strOrigem(i), a.m_strDestino(i)})
-                Assert.Equal({e.m_nCjDx(i), e.m_nEndDx(i), e.m_nVariavel(i), e.m_nValor(i)}, {a.m_nCjDx(i), a.m_nEndDx(i), a.m_nVariavel(i), a.m_nValor(i)})
             End If
+            ' The field-bus frame that Gravar sends as MSG also brings these back from the device.
+            Assert.Equal({e.m_nCjDx(i), e.m_nEndDx(i), e.m_nVariavel(i), e.m_nValor(i)}, {a.m_nCjDx(i), a.m_nEndDx(i), a.m_nVariavel(i), a.m_nValor(i)})
         Next
         expected.Dispose()
     End Sub
