@@ -27,6 +27,8 @@ Partial Public Class frmMain
             .txtCtr.Text = Str(MSG.m_nCtr(Index))
             If MSG.m_nCtr(Index) > 0 Then
                 .chkCtr.Checked = True
+            Else
+                .chkCtr.Checked = False
             End If
 
             .txtPulso.Text = Str(MSG.m_nPulso(Index))
@@ -40,8 +42,13 @@ Partial Public Class frmMain
 
             If MSG.m_strOrigem(Index) = "Celular" Then
                 .chkCelOrigem.Checked = True
+                .chkIoOrigem.Checked = False
             ElseIf MSG.m_strOrigem(Index) = "IO" Then
+                .chkCelOrigem.Checked = False
                 .chkIoOrigem.Checked = True
+            Else
+                .chkCelOrigem.Checked = False
+                .chkIoOrigem.Checked = False
             End If
             .txtSMS.Text = MSG.m_strMsg(Index)
             .lvwTelefones.Items.Clear()
@@ -99,6 +106,8 @@ Partial Public Class frmMain
             .txtCtr.Text = Str(MSG.m_nCtr(Index))
             If MSG.m_nCtr(Index) > 0 Then
                 .chkCtr.Checked = True
+            Else
+                .chkCtr.Checked = False
             End If
 
             .txtPulso.Text = Str(MSG.m_nPulso(Index))
@@ -116,22 +125,34 @@ Partial Public Class frmMain
 
             If entradaUsada1 = True And MSG.getConta(Index, 1) <= 1 Then
                 ' When an input is marked as used by a slot whose count is above 1, a slot whose
-                ' own count for it is 0 or 1 gets that input's on/off triggers locked. The code
-                ' here only disables them.
+                ' own count for it is 0 or 1 gets that input's on/off triggers locked; any other
+                ' slot gets them enabled again.
                 .chkEL1.Enabled = False
                 .chkED1.Enabled = False
+            Else
+                .chkEL1.Enabled = True
+                .chkED1.Enabled = True
             End If
             If entradaUsada2 = True And MSG.getConta(Index, 2) <= 1 Then
                 .chkEL2.Enabled = False
                 .chkED2.Enabled = False
+            Else
+                .chkEL2.Enabled = True
+                .chkED2.Enabled = True
             End If
             If entradaUsada3 = True And MSG.getConta(Index, 3) <= 1 Then
                 .chkEL3.Enabled = False
                 .chkED3.Enabled = False
+            Else
+                .chkEL3.Enabled = True
+                .chkED3.Enabled = True
             End If
             If entradaUsada4 = True And MSG.getConta(Index, 4) <= 1 Then
                 .chkEL4.Enabled = False
                 .chkED4.Enabled = False
+            Else
+                .chkEL4.Enabled = True
+                .chkED4.Enabled = True
             End If
         End With
 

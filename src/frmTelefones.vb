@@ -34,6 +34,7 @@ Public Class frmTelefones
                 If frmEditaTelefone.ShowDialog(Me) = DialogResult.OK Then
                     .Text = frmEditaTelefone.txtIndice.Text
                     .SubItems(1).Text = frmEditaTelefone.txtTelefone.Text
+                    frmMain.m_strTelefone(.Index + 1) = .SubItems(1).Text
                 End If
             End With
         End If
@@ -62,8 +63,9 @@ Public Class frmTelefones
 
             If frmEditaTelefone.ShowDialog(Me) = DialogResult.OK Then
                 ' The index is read back from the entry dialog, so the number is saved at the
-                ' position typed there, not necessarily the one offered. Non-numeric text makes
-                ' CInt throw.
+                ' position typed there, not necessarily the one offered. A position that is not a
+                ' number from 1 to 8 saves nothing.
+                If Not IsNumeric(frmEditaTelefone.txtIndice.Text) OrElse CInt(frmEditaTelefone.txtIndice.Text) < 1 OrElse CInt(frmEditaTelefone.txtIndice.Text) > 8 Then Return False
                 nIndice = CInt(frmEditaTelefone.txtIndice.Text)
                 frmMain.m_strTelefone(nIndice) = frmEditaTelefone.txtTelefone.Text
                 Return True

@@ -49,20 +49,58 @@ Public Class FormTests
                 Assert.Equal({"5559999", "", "5553333", "", "", "", "", "5558888"}, frm.m_strTelefone.Skip(1))
                 Assert.Equal(3, Global.ElvaFen.My.MySettings.Default.totalTelefones)
 
-                ' Cancel leaves the numbers as they were; a row edited in place is not copied back.
-                ' With eight numbers counted, Adiciona opens nothing.
+                ' A position typed outside 1 to 8 saves nothing. A row edited in place is kept, as
+                ' any other change is, also on Cancel. With eight numbers counted, Adiciona opens
+                ' nothing.
                 ui.Answer(Sub(f)
                               Dim dlg As frmTelefones = DirectCast(f, frmTelefones)
                               Assert.Equal("1=5559999", Listed(dlg)(0))
-                              Global.ElvaFen.My.MySettings.Default.totalTelefones = 8
                               dlg.btnAdiciona.PerformClick()
                               SelectRow(dlg, 4)
                               Ui.Invoke(dlg.lvwTelefones, "OnDoubleClick", EventArgs.Empty)
+                              Global.ElvaFen.My.MySettings.Default.totalTelefones = 8
+                              dlg.btnAdiciona.PerformClick()
                               dlg.btnCancel.PerformClick()
                           End Sub)
+                ui.Answer(Edit("9", "5559090"))
                 ui.Answer(Edit("4", "5554444"))
                 frm.tsbTelefones.PerformClick()
-                Assert.Equal("", frm.m_strTelefone(4))
+                Assert.Equal({"5559999", "", "5553333", "5554444", "", "", "", "5558888"}, frm.m_strTelefone.Skip(1))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheIndexDialogShowsEachSlotsOwnOriginAndLocks()
+        Ui.Run(
+            Sub(ui)
+                Dim frm As frmMain = ui.Main()
+                Dim seen As New List(Of Boolean())
+                Dim open As Action(Of Integer, Action(Of frmIndices)) =
+                    Sub(row, edit)
+                        ui.Answer(Sub(f)
+                                      Dim dlg As frmIndices = DirectCast(f, frmIndices)
+                                      seen.Add({dlg.chkCelOrigem.Checked, dlg.chkEL1.Enabled})
+                                      edit(dlg)
+                                  End Sub)
+                        frm.MessageList.SelectedItems.Clear()
+                        frm.MessageList.Items(row - 1).Selected = True
+                        Ui.Invoke(frm.MessageList, "OnDoubleClick", EventArgs.Empty)
+                    End Sub
+                ' Slot 1 counts input 1 three times, which locks that input in slots that don't count it.
+                open(1, Sub(dlg)
+                            dlg.chkCelOrigem.Checked = True
+                            dlg.txtContaE1.Text = "3"
+                            dlg.btnOK.PerformClick()
+                        End Sub)
+                open(2, Sub(dlg) dlg.btnCancel.PerformClick())
+                open(1, Sub(dlg) dlg.btnCancel.PerformClick())
+                Assert.Equal({New Boolean() {False, True}, New Boolean() {False, False}, New Boolean() {True, True}}, seen)
+
+                ' AbreMensagem lists the eight phones of the settings in the index dialog.
+                Global.ElvaFen.My.MySettings.Default.TEL08 = "5558888"
+                ui.Answer(Sub(f) DirectCast(f, frmEditaTelefone).btnCancel.PerformClick())
+                Assert.False(CBool(Ui.Invoke(frm, "AbreMensagem", 1)))
+                Assert.Equal("5558888", Global.ElvaFen.My.MyProject.Forms.frmIndices.lvwTelefones.Items(7).SubItems(1).Text)
             End Sub)
     End Sub
 
