@@ -110,29 +110,29 @@ Partial Public Class frmMain
 
             'grupo 4 - tabela de dados de cada grupo pulando apenas numeros binarios 1,2,4,8,16,32,64,128,256....
 
-            My.Settings.ELG01 = InputLevel1.Checked * 1    ' ELG é CNT
-            ' VB converts a checked box (True) to -1. A checked box therefore stores -2 here, -4
-            ' and -8 on the next lines, and -1 on the line above, while an unchecked box stores 0.
-            My.Settings.ELG03 = InputLevel2.Checked * 2
-            My.Settings.ELG05 = InputLevel3.Checked * 4
-            My.Settings.ELG07 = InputLevel4.Checked * 8
+            My.Settings.ELG01 = IIf(InputLevel1.Checked, 1, 0) * 1    ' ELG é CNT
+            ' IIf turns a checked box into 1, so it stores its weight: 2 here, 4 and 8 on the next
+            ' lines and 1 on the line above, while an unchecked box stores 0.
+            My.Settings.ELG03 = IIf(InputLevel2.Checked, 1, 0) * 2
+            My.Settings.ELG05 = IIf(InputLevel3.Checked, 1, 0) * 4
+            My.Settings.ELG07 = IIf(InputLevel4.Checked, 1, 0) * 8
 
             ' Each group stores four values, so its four check boxes cover the weights 1, 2, 4 and
             ' 8 from the binary sequence named above.
-            My.Settings.EDG02 = InputDigital1.Checked ' EDG é CNT
-            My.Settings.EDG04 = InputDigital2.Checked * 2
-            My.Settings.EDG06 = InputDigital3.Checked * 4
-            My.Settings.EDG08 = InputDigital4.Checked * 8
+            My.Settings.EDG02 = IIf(InputDigital1.Checked, 1, 0) ' EDG é CNT
+            My.Settings.EDG04 = IIf(InputDigital2.Checked, 1, 0) * 2
+            My.Settings.EDG06 = IIf(InputDigital3.Checked, 1, 0) * 4
+            My.Settings.EDG08 = IIf(InputDigital4.Checked, 1, 0) * 8
 
-            My.Settings.SLG09 = OutputLevel1.Checked ' SLG é CNT
-            My.Settings.SLG11 = OutputLevel2.Checked * 2
-            My.Settings.SLG13 = OutputLevel3.Checked * 4
-            My.Settings.SLG15 = OutputLevel4.Checked * 8
+            My.Settings.SLG09 = IIf(OutputLevel1.Checked, 1, 0) ' SLG é CNT
+            My.Settings.SLG11 = IIf(OutputLevel2.Checked, 1, 0) * 2
+            My.Settings.SLG13 = IIf(OutputLevel3.Checked, 1, 0) * 4
+            My.Settings.SLG15 = IIf(OutputLevel4.Checked, 1, 0) * 8
 
-            My.Settings.SDG10 = OutputDigital1.Checked ' SDG é CNT
-            My.Settings.SDG12 = OutputDigital2.Checked * 2
-            My.Settings.SDG14 = OutputDigital3.Checked * 4
-            My.Settings.SDG16 = OutputDigital4.Checked * 8
+            My.Settings.SDG10 = IIf(OutputDigital1.Checked, 1, 0) ' SDG é CNT
+            My.Settings.SDG12 = IIf(OutputDigital2.Checked, 1, 0) * 2
+            My.Settings.SDG14 = IIf(OutputDigital3.Checked, 1, 0) * 4
+            My.Settings.SDG16 = IIf(OutputDigital4.Checked, 1, 0) * 8
 
 
             ' SMS01 to SMS16 come from the text boxes copied above. SMS17 to SMS32 are sent from
@@ -222,7 +222,7 @@ Partial Public Class frmMain
             For i = 1 To 8
 
                 UpdateProgressBar("Mensagem PER " & Format(i, "00") & "...")
-                EnviaComando(My.Settings.PIN, "PER" & Format(i, "00"), My.Settings.PER01)
+                EnviaComando(My.Settings.PIN, "PER" & Format(i, "00"), My.Settings("PER" & Format(i, "00")))
 
             Next
 

@@ -266,14 +266,15 @@ Partial Public Class frmMain
     Private Sub tsmNovo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmNovo.Click
         Dim strResp As String
         Dim i As Byte
-        ' The prompt appears only when a file path is set. Yes persists My.Settings; Cancel leaves
-        ' everything as it was.
+        ' The prompt appears only when a file path is set. Yes persists My.Settings and saves the
+        ' current file; Cancel leaves everything as it was.
         If m_strPath <> "" Then
             strResp = MsgBox("Deseja salvar as alterações?", _
                          MsgBoxStyle.YesNoCancel + MsgBoxStyle.Exclamation, "Atenção")
             Select Case strResp
                 Case MsgBoxResult.Yes
                     My.Settings.Save()
+                    GSDSalva(m_strPath)
                 Case MsgBoxResult.Cancel
                     Exit Sub
             End Select
@@ -401,10 +402,13 @@ Erro_Handler:
 
         'Get the object out of the file, cast it back to the correct type, 
         'and set it to MSG 
-        MSG = CType(ser.Deserialize(myTextReader), CMsg)
-        ' MSG is replaced by a new instance, so any reference to the previous object no longer
-        ' reflects the loaded data.
-        myTextReader.Close()
+        Try
+            MSG = CType(ser.Deserialize(myTextReader), CMsg)
+            ' MSG is replaced by a new instance, so any reference to the previous object no longer
+            ' reflects the loaded data.
+        Finally
+            myTextReader.Close()
+        End Try
 
     End Sub
 

@@ -626,7 +626,7 @@ ErrDesmontaStringDx:
             m_strPath = SaveFileDialog1.FileName
             GSDSalva(m_strPath)
         Else
-            GoTo ErrtsmSalvarComo_Click
+            Exit Sub
         End If
         Exit Sub
 ErrtsmSalvarComo_Click:

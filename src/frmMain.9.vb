@@ -418,11 +418,12 @@ Erro:
         If (m_strPath <> "") Then
             Dim resp As String
             ' OkCancel (1) plus AbortRetryIgnore (2) adds up to style 3, so the box shows
-            ' Yes/No/Cancel. 6 is Yes and saves only the settings, 2 is Cancel and aborts, and No
-            ' (7) goes on without saving.
+            ' Yes/No/Cancel. 6 is Yes and saves the settings and the current file, 2 is Cancel and
+            ' aborts, and No (7) goes on without saving.
             resp = CInt(MsgBox("Deseja salvar as alterações?", MsgBoxStyle.Exclamation + MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore, "Atenção"))
             If (resp = 6) Then
                 My.Settings.Save()
+                GSDSalva(m_strPath)
             ElseIf (resp = 2) Then
                 Exit Sub
             End If

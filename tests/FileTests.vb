@@ -54,9 +54,21 @@ Public Class FileTests
                 frm.tsbNovo.PerformClick()
                 Assert.Equal(Table.Phone(1), frm.m_strTelefone(1))
 
+                ' Yes saves the open file first.
+                For Each novo As ToolStripItem In {frm.tsbNovo, frm.tsmNovo}
+                    Dim file As String = NewPath()
+                    Table.Fill(frm)
+                    Ui.SetField(frm, "m_strPath", file)
+                    ui.Replies.Enqueue(DialogResult.Yes)
+                    novo.PerformClick()
+                    Assert.Contains(Table.Phone(1), IO.File.ReadAllLines(file))
+                Next
+
+                Table.Fill(frm)
+                Ui.SetField(frm, "m_strPath", NewPath())
                 ui.Replies.Enqueue(DialogResult.No)
                 frm.tsmNovo.PerformClick()
-                Assert.Equal({"Deseja salvar as alterações?", "Deseja salvar as alterações?"}, ui.Messages)
+                Assert.Equal(Enumerable.Repeat("Deseja salvar as alterações?", 4), ui.Messages)
                 Dim msg As CMsg = DirectCast(Ui.Field(frm, "MSG"), CMsg)
                 Assert.All(Enumerable.Range(1, 8), Sub(j) Assert.Equal("", frm.m_strTelefone(j)))
                 Assert.All(Enumerable.Range(1, 32), Sub(i) Assert.False(msg.isConsistent(i) Or msg.getCheckAt(i, 1) Or msg.m_nPulso(i) <> 0))
