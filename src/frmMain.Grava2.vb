@@ -1,7 +1,6 @@
 Option Explicit On
 
 Imports System.IO.Ports
-Imports EncodePort
 
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form

@@ -160,7 +160,6 @@ Partial Public Class frmMain
     Private Sub frmIndicesEnd(ByVal Index As Byte)
         Dim bchk As Boolean
         With frmIndices
-            'Step (2)
 
             If .chkCelOrigem.Checked Then
                 MSG.m_strOrigem(Index) = "Celular"
@@ -202,7 +201,7 @@ Partial Public Class frmMain
                 MSG.m_strDestino(Index) = ""
             End If
 
-            '(17) Origens de chamada
+            ' Origens de chamada
             'Entradas
             MSG.setCheckAtInOn(Index, 1, .chkEL1.Checked)
             MSG.setCheckAtInOn(Index, 2, .chkEL2.Checked)
@@ -227,7 +226,6 @@ Partial Public Class frmMain
             MSG.setCheckAtOutOff(Index, 3, .chkSD3.Checked)
             MSG.setCheckAtOutOff(Index, 4, .chkSD4.Checked)
 
-            '(18)
             MSG.setConta(Index, 1, Val(.txtContaE1.Text))
             MSG.setConta(Index, 2, Val(.txtContaE2.Text))
             MSG.setConta(Index, 3, Val(.txtContaE3.Text))
@@ -249,7 +247,6 @@ Partial Public Class frmMain
             End If
 
 
-            '(19)(20)
             MSG.m_nCtr(Index) = Val(.txtCtr.Text)
             ' Pulso is stored as a number only. On reopening, 0 shows as retentive and anything
             ' above 0 shows as pulse, so the ckPulso and ckRetentiva boxes themselves are not
@@ -423,7 +420,6 @@ Erro_Handler:
             Dim x As String
             Try
 
-                ' ### SIGA: PASSO 3-C-2 ###
                 x = My.Settings.PIN & " LTA" ' LETURA 
                 ' The stored PIN, which tsmLer_Click saved just before, prefixes the read command.
                 SerialPort1.Write(x)
@@ -449,7 +445,6 @@ Erro_Handler:
             outFile = My.Computer.FileSystem.OpenTextFileWriter(My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\rxtelviza.txt", False)
 
 
-            ' ### SIGA: PASSO 3-C-4 ###
             Dim bytes() As Char
             Dim length As Integer
             Thread.Sleep(1000)
