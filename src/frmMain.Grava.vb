@@ -10,8 +10,8 @@ Partial Public Class frmMain
     Private Sub Grava()
         Dim c As Byte
         Dim d As Byte
-        Dim e, f As Long
-        Dim g As Double
+        Dim nValor, nValorDesliga As Long
+        Dim nPermissao As Double
         ' The PIN must be exactly four characters. It prefixes every command.
         If Len(My.Settings.PIN) <> 4 Then
             MsgBox("Erro no PIN digitado")
@@ -76,12 +76,12 @@ Partial Public Class frmMain
             ' Each PER value is a 32-bit mask of permission checks for one phone, with bit d-1 set
             ' for check d. Checks 1 and 3 give 1 + 4 = 5. A Double holds 2^31 without overflow.
             For c = 1 To 8
-                g = 0
+                nPermissao = 0
                 For d = 1 To 32
-                    g += IIf(MSG.getCheckAt(d, c), "1", "0") * (2 ^ (d - 1))
+                    nPermissao += IIf(MSG.getCheckAt(d, c), "1", "0") * (2 ^ (d - 1))
                 Next
                 UpdateProgressBar("Gravando PER" & Format(c, "00") & "...")
-                If Not EnviaComando(My.Settings.PIN, "PER" & Format(c, "00"), g) Then
+                If Not EnviaComando(My.Settings.PIN, "PER" & Format(c, "00"), nPermissao) Then
                     CloseProgressBar()
                     ClosePort()
                     MsgBox("Erro na configuração do TelviZa")
@@ -102,21 +102,21 @@ Partial Public Class frmMain
             ' SLG/SDG values are 4-bit masks over the four outputs for one entry, from 0 to 15.
             ' Output 2 and output 4 give 2 + 8 = 10.
             For c = 1 To 32
-                e = 0
-                f = 0
+                nValor = 0
+                nValorDesliga = 0
                 For d = 1 To 4
-                    e += IIf(MSG.getCheckAtOutOn(c, d), "1", "0") * (2 ^ (d - 1))
-                    f += IIf(MSG.getCheckAtOutOff(c, d), "1", "0") * (2 ^ (d - 1))
+                    nValor += IIf(MSG.getCheckAtOutOn(c, d), "1", "0") * (2 ^ (d - 1))
+                    nValorDesliga += IIf(MSG.getCheckAtOutOff(c, d), "1", "0") * (2 ^ (d - 1))
                 Next
                 UpdateProgressBar("Gravando SLG" & Format(c, "00") & "...")
-                If Not EnviaComando(My.Settings.PIN, "SLG" & Format(c, "00"), e) Then
+                If Not EnviaComando(My.Settings.PIN, "SLG" & Format(c, "00"), nValor) Then
                     CloseProgressBar()
                     ClosePort()
                     MsgBox("Erro na configuração do TelviZa")
                     Exit Sub
                 End If
                 UpdateProgressBar("Gravando SDG" & Format(c, "00") & "...")
-                If Not EnviaComando(My.Settings.PIN, "SDG" & Format(c, "00"), f) Then
+                If Not EnviaComando(My.Settings.PIN, "SDG" & Format(c, "00"), nValorDesliga) Then
                     CloseProgressBar()
                     ClosePort()
                     MsgBox("Erro na configuração do TelviZa")
@@ -127,21 +127,21 @@ Partial Public Class frmMain
             ' Each ELG/EDG value is a 32-bit mask over the 32 entries for one input, with bit c-1
             ' set for entry c. All set gives 4294967295, which fits in a Long.
             For d = 1 To 4
-                e = 0
-                f = 0
+                nValor = 0
+                nValorDesliga = 0
                 For c = 1 To 32
-                    e += IIf(MSG.getCheckAtInOn(c, d), "1", "0") * (2 ^ (c - 1))
-                    f += IIf(MSG.getCheckAtInOff(c, d), "1", "0") * (2 ^ (c - 1))
+                    nValor += IIf(MSG.getCheckAtInOn(c, d), "1", "0") * (2 ^ (c - 1))
+                    nValorDesliga += IIf(MSG.getCheckAtInOff(c, d), "1", "0") * (2 ^ (c - 1))
                 Next
                 UpdateProgressBar("Gravando ELG" & Format(d, "00") & "...")
-                If Not EnviaComando(My.Settings.PIN, "ELG" & Format(d, "00"), e) Then
+                If Not EnviaComando(My.Settings.PIN, "ELG" & Format(d, "00"), nValor) Then
                     CloseProgressBar()
                     ClosePort()
                     MsgBox("Erro na configuração do TelviZa")
                     Exit Sub
                 End If
                 UpdateProgressBar("Gravando EDG" & Format(d, "00") & "...")
-                If Not EnviaComando(My.Settings.PIN, "EDG" & Format(d, "00"), f) Then
+                If Not EnviaComando(My.Settings.PIN, "EDG" & Format(d, "00"), nValorDesliga) Then
                     CloseProgressBar()
                     ClosePort()
                     MsgBox("Erro na configuração do TelviZa")
@@ -152,15 +152,15 @@ Partial Public Class frmMain
             ' Each CTP value is the first count above 1 among the 32 entries for that input. It
             ' stays 1 when none qualifies.
             For d = 1 To 4
-                e = 1
+                nValor = 1
                 For c = 1 To 32
                     If MSG.getConta(c, d) > 1 Then
-                        e = MSG.getConta(c, d)
+                        nValor = MSG.getConta(c, d)
                         Exit For
                     End If
                 Next
                 UpdateProgressBar("Gravando CTP" & Format(d, "00") & "...")
-                If Not EnviaComando(My.Settings.PIN, "CTP" & Format(d, "00"), e) Then
+                If Not EnviaComando(My.Settings.PIN, "CTP" & Format(d, "00"), nValor) Then
                     CloseProgressBar()
                     ClosePort()
                     MsgBox("Erro na configuração do TelviZa")
@@ -169,10 +169,10 @@ Partial Public Class frmMain
             Next
             ' CTR is sent once, for the first counter slot with a value above zero. If no slot
             ' qualifies, the value is 0.
-            e = 0
+            nValor = 0
             For c = 1 To 32
                 If MSG.m_nCtr(c) > 0 Then
-                    e = MSG.m_nCtr(c)
+                    nValor = MSG.m_nCtr(c)
                     Exit For
                 End If
             Next
@@ -180,7 +180,7 @@ Partial Public Class frmMain
             ' "CTR32 0".
             If c > 32 Then c = 32
             UpdateProgressBar("Gravando CTR" & Format(c, "00") & "...")
-            If Not EnviaComando(My.Settings.PIN, "CTR" & Format(c, "00"), e) Then
+            If Not EnviaComando(My.Settings.PIN, "CTR" & Format(c, "00"), nValor) Then
                 CloseProgressBar()
                 ClosePort()
                 MsgBox("Erro na configuração do TelviZa")

@@ -375,9 +375,9 @@ Partial Public Class frmMain
     Private Sub tsbAbrir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbAbrir.Click
         On Error GoTo Erro
         If (m_strPath <> "") Then
-            Dim I As MsgBoxResult
-            I = MsgBox("Certifique-se se o arquivo corrente foi salvo." & vbCrLf & "Deseja continuar?", MsgBoxStyle.YesNo + MsgBoxStyle.Exclamation + MsgBoxStyle.DefaultButton2, "Atenção")
-            If (I = MsgBoxResult.No) Then
+            Dim mr As MsgBoxResult
+            mr = MsgBox("Certifique-se se o arquivo corrente foi salvo." & vbCrLf & "Deseja continuar?", MsgBoxStyle.YesNo + MsgBoxStyle.Exclamation + MsgBoxStyle.DefaultButton2, "Atenção")
+            If (mr = MsgBoxResult.No) Then
                 Exit Sub
             End If
             ' Only the file name after the last backslash is proposed. The folder comes from

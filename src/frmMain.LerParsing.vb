@@ -11,11 +11,11 @@ Partial Public Class frmMain
 
         Dim strFile As String
         Dim linha, bufferA1, bufferMSG As String
-        Dim nFone As Byte
-        Dim nNumeroSerie As ULong
+        Dim nLinha As Byte
+        Dim nMascara As ULong
         Dim cont, nbit As Byte
         Dim numbit, numbit2 As Integer
-        Dim ufi32 As ULong
+        Dim nIndice As ULong
         Dim nCont As Byte
 
         strFile = FileIO.SpecialDirectories.MyDocuments + "\rxtelviza.txt"
@@ -28,7 +28,7 @@ Partial Public Class frmMain
             linha = file.ReadLine()
         Loop Until file.EndOfStream Or InStr(linha, "Fones:") > 0
         UpdateProgressBar("Preenchendo telefones...")
-        nFone = 1
+        nLinha = 1
         Do
             linha = file.ReadLine()
             ' Blank lines are skipped, except a blank last line, which is stored as a phone.
@@ -36,9 +36,9 @@ Partial Public Class frmMain
             If linha = "Permissoes:" Then Exit Do
             ' m_strTelefone is indexed from 1 to 8, so the array must already be sized for index 8
             ' before this runs.
-            m_strTelefone(nFone) = linha
-            nFone += 1
-            If nFone > 8 Then GoTo EndFones
+            m_strTelefone(nLinha) = linha
+            nLinha += 1
+            If nLinha > 8 Then GoTo EndFones
         Loop
 EndFones:
         file.BaseStream.Seek(0, SeekOrigin.Begin)
@@ -51,33 +51,33 @@ EndFones:
             linha = file.ReadLine()
         Loop Until file.EndOfStream Or InStr(linha, "Permissoes:") > 0
         UpdateProgressBar("Lendo arquivo...")
-        nFone = 1
+        nLinha = 1
         Do
             linha = file.ReadLine()
             If Not file.EndOfStream And linha = "" Then Continue Do
             If linha = "SMS:" Then Exit Do
-            nNumeroSerie = Convert.ToUInt64(CDec(linha))
+            nMascara = Convert.ToUInt64(CDec(linha))
             nbit = 1
             Do
                 ' An all-ones value (4294967295) is not halved, so every one of the 32 bits reads
                 ' as set. Any other value is split into bits by halving, lowest bit first.
-                If nNumeroSerie = 4294967295.0 Then
+                If nMascara = 4294967295.0 Then
                     numbit = 1
                 Else
                     ' The remainder after halving is the current lowest bit. For example, 6 gives
                     ' 0, 1, 1 and then zeros, so bits 2 and 3 are checked for this phone.
-                    numbit = nNumeroSerie - 2 * Fix(nNumeroSerie / 2)
-                    nNumeroSerie = Fix(nNumeroSerie / 2)
+                    numbit = nMascara - 2 * Fix(nMascara / 2)
+                    nMascara = Fix(nMascara / 2)
                 End If
                 If numbit = 1 Then
-                    MSG.setCheckAt(nbit, nFone, True)
+                    MSG.setCheckAt(nbit, nLinha, True)
                 Else
-                    MSG.setCheckAt(nbit, nFone, False)
+                    MSG.setCheckAt(nbit, nLinha, False)
                 End If
                 nbit += 1
             Loop While nbit <= 32
-            nFone += 1
-            If nFone > 8 Then GoTo EndPermissoes
+            nLinha += 1
+            If nLinha > 8 Then GoTo EndPermissoes
         Loop
 EndPermissoes:
         ' Busca as mensagens dentro de SMS
@@ -87,17 +87,17 @@ EndPermissoes:
         Do
             linha = file.ReadLine()
         Loop Until file.EndOfStream Or InStr(linha, "SMS:") > 0
-        nFone = 1
+        nLinha = 1
         Do
             linha = file.ReadLine()
             If Not file.EndOfStream And linha = "" Then Continue Do
             If linha = "MSG:" Then Exit Do
             ' Lines that are empty or a single space fill their slot; contMsg ends at the last
             ' slot that holds a message.
-            If linha <> "" And linha <> " " Then contMsg = nFone
-            MSG.m_strMsg(nFone) = linha
-            nFone += 1
-            If nFone > 32 Then GoTo EndSMS
+            If linha <> "" And linha <> " " Then contMsg = nLinha
+            MSG.m_strMsg(nLinha) = linha
+            nLinha += 1
+            If nLinha > 32 Then GoTo EndSMS
         Loop
 EndSMS:
         ' Busca as mensagens seriais dentro de MSG:
@@ -117,7 +117,7 @@ EndSMS:
         ' line by line.
         nBuffer = 13
         UpdateProgressBar("Lendo nodos...")
-        nFone = 1
+        nLinha = 1
         Do
             bufferMSG = ""
             For cont = 1 To nBuffer
@@ -128,7 +128,7 @@ EndSMS:
                 If nCont = 13 And cont = 1 Then ' se primeiro caracter de cada linha for 13 (enter)
                     nCont = file.Read
                     If nCont = 10 And cont = 1 Then ' se próximo ficar for 10, trata-se de apenas uma linha vazia. Resposta 12
-                        nFone -= 1
+                        nLinha -= 1
                         status = 1                      ' fica marcado que teve uma linha vazia e não deve tratar o buffer
                         Exit For
                     Else
@@ -147,11 +147,11 @@ EndSMS:
                 End If
             Next
             If status <> 1 Then
-                MSG.m_strMsgSerial(nFone) = bufferMSG
+                MSG.m_strMsgSerial(nLinha) = bufferMSG
             End If
             status = 0
-            nFone += 1
-        Loop While nFone <= 32
+            nLinha += 1
+        Loop While nLinha <= 32
 
         ' Lê informações dentro de NUM: em ordem sequencial
         ' Verifica se existe algo após NUM em modelagens anteriores
@@ -218,7 +218,7 @@ GET_POS2STRING:
         Do
             linha = file.ReadLine()
         Loop Until file.EndOfStream Or InStr(linha, "LIN:") > 0
-        nFone = 1
+        nLinha = 1
         Do
             linha = file.ReadLine()
             If Not file.EndOfStream And linha = "" Then Continue Do
@@ -227,26 +227,26 @@ GET_POS2STRING:
             linha = removenull(linha)
             ' Columns 1-4, 6-9 and 11-14 hold A1, A2 and BB. Columns 5, 10 and 15 are separators.
             bufferA1 = Mid(linha, 1, 4)     ' parte inicial
-            MSG.m_nA1(nFone) = Val(bufferA1)
+            MSG.m_nA1(nLinha) = Val(bufferA1)
             bufferA1 = Mid(linha, 6, 4)
-            MSG.m_nA2(nFone) = Val(bufferA1)
+            MSG.m_nA2(nLinha) = Val(bufferA1)
             bufferA1 = Mid(linha, 11, 4)
-            MSG.m_nBB(nFone) = Val(bufferA1)
+            MSG.m_nBB(nLinha) = Val(bufferA1)
             ' The digit in column 16 selects the decimal mask. Any other character leaves the
             ' previous mask for this line in place.
             If Mid(linha, 16, 1) = "0" Then                 ' apenas inteiro
-                MSG.m_strPt(nFone) = "0000"
+                MSG.m_strPt(nLinha) = "0000"
             ElseIf Mid(linha, 16, 1) = "1" Then             ' 1 casa decimal
-                MSG.m_strPt(nFone) = "000,0"
+                MSG.m_strPt(nLinha) = "000,0"
             ElseIf Mid(linha, 16, 1) = "2" Then             ' 2 casas decimais
-                MSG.m_strPt(nFone) = "00,00"
+                MSG.m_strPt(nLinha) = "00,00"
             ElseIf Mid(linha, 16, 1) = "3" Then             ' 3 casas decimais
-                MSG.m_strPt(nFone) = "0,000"
+                MSG.m_strPt(nLinha) = "0,000"
             ElseIf Mid(linha, 16, 1) = "4" Then             ' 4 casas decimais
-                MSG.m_strPt(nFone) = ",0000"
+                MSG.m_strPt(nLinha) = ",0000"
             End If
-            nFone += 1
-            If nFone > 32 Then GoTo EndLIN
+            nLinha += 1
+            If nLinha > 32 Then GoTo EndLIN
         Loop
 EndLIN:
         ' Atenção ao status das entradas e saidas e alterá-los na classe
@@ -259,35 +259,35 @@ EndLIN:
         Do
             linha = file.ReadLine()
         Loop Until file.EndOfStream Or InStr(linha, "EntradaLiga:") > 0
-        nFone = 1
+        nLinha = 1
         Do
             linha = file.ReadLine()
             If Not file.EndOfStream And linha = "" Then Continue Do
             If linha = "EntradaDesliga:" Then GoTo EndEntradaLiga
-            nNumeroSerie = Convert.ToUInt64(CDec(linha))
+            nMascara = Convert.ToUInt64(CDec(linha))
             nbit = 1
             Do
-                If nNumeroSerie = 4294967295.0 Then
+                If nMascara = 4294967295.0 Then
                     numbit = 1
                 Else
-                    numbit = nNumeroSerie - 2 * Fix(nNumeroSerie / 2)
-                    nNumeroSerie = Fix(nNumeroSerie / 2)
+                    numbit = nMascara - 2 * Fix(nMascara / 2)
+                    nMascara = Fix(nMascara / 2)
                 End If
                 If numbit = 1 Then
-                    MSG.setCheckAtInOn(nbit, nFone, True)
+                    MSG.setCheckAtInOn(nbit, nLinha, True)
                     ' Each input line is one of 4 inputs, and each of its 32 bits is a message
                     ' slot. A set bit marks that message as coming from IO and going to Celular.
                     MSG.m_strOrigem(nbit) = "IO"
                     MSG.m_strDestino(nbit) = "Celular"
                     IO_IN(nbit) = True
                 Else
-                    MSG.setCheckAtInOn(nbit, nFone, False)
+                    MSG.setCheckAtInOn(nbit, nLinha, False)
                     IO_IN(nbit) = False
                 End If
                 nbit += 1
             Loop While nbit <= 32
-            nFone += 1
-            If nFone > 4 Then GoTo EndEntradaLiga
+            nLinha += 1
+            If nLinha > 4 Then GoTo EndEntradaLiga
         Loop
 EndEntradaLiga:
         ' Busca entradas de IO com permissao para desliga
@@ -297,33 +297,33 @@ EndEntradaLiga:
         Do
             linha = file.ReadLine()
         Loop Until file.EndOfStream Or InStr(linha, "EntradaDesliga:") > 0
-        nFone = 1
+        nLinha = 1
         Do
             linha = file.ReadLine()
             If Not file.EndOfStream And linha = "" Then Continue Do
             If linha = "SaidaLiga:" Then GoTo EndEntradaDesliga
-            nNumeroSerie = Convert.ToUInt64(CDec(linha))
+            nMascara = Convert.ToUInt64(CDec(linha))
             nbit = 1
             Do
-                If nNumeroSerie = 4294967295.0 Then
+                If nMascara = 4294967295.0 Then
                     numbit = 1
                 Else
-                    numbit = nNumeroSerie - 2 * Fix(nNumeroSerie / 2)
-                    nNumeroSerie = Fix(nNumeroSerie / 2)
+                    numbit = nMascara - 2 * Fix(nMascara / 2)
+                    nMascara = Fix(nMascara / 2)
                 End If
                 If numbit = 1 Then
-                    MSG.setCheckAtInOff(nbit, nFone, True)
+                    MSG.setCheckAtInOff(nbit, nLinha, True)
                     MSG.m_strOrigem(nbit) = "IO"
                     MSG.m_strDestino(nbit) = "Celular"
                     IO_IN(nbit) = True
                 Else
-                    MSG.setCheckAtInOff(nbit, nFone, False)
+                    MSG.setCheckAtInOff(nbit, nLinha, False)
                     IO_IN(nbit) = False
                 End If
                 nbit += 1
             Loop While nbit <= 32
-            nFone += 1
-            If nFone > 4 Then GoTo EndEntradaDesliga
+            nLinha += 1
+            If nLinha > 4 Then GoTo EndEntradaDesliga
         Loop
 EndEntradaDesliga:
         ' Busca saidas de IO com permissao para liga
@@ -333,36 +333,36 @@ EndEntradaDesliga:
         Do
             linha = file.ReadLine()
         Loop Until file.EndOfStream Or InStr(linha, "SaidaLiga:") > 0
-        nFone = 1
+        nLinha = 1
         Do
             linha = file.ReadLine()
             If Not file.EndOfStream And linha = "" Then Continue Do
             If linha = "SaidaDesliga:" Then GoTo EndSaidaLiga
             linha = removenull(linha)
-            nNumeroSerie = Convert.ToUInt64(CDec(linha))
+            nMascara = Convert.ToUInt64(CDec(linha))
             nbit = 1
             Do
-                If nNumeroSerie = 4294967295.0 Then
+                If nMascara = 4294967295.0 Then
                     numbit = 1
                 Else
-                    numbit = nNumeroSerie - 2 * Fix(nNumeroSerie / 2)
-                    nNumeroSerie = Fix(nNumeroSerie / 2)
+                    numbit = nMascara - 2 * Fix(nMascara / 2)
+                    nMascara = Fix(nMascara / 2)
                 End If
                 ' In the output sections each line is one message (up to 32) and holds only 4
                 ' bits, one per output. The arguments are therefore (message, output), the reverse
                 ' of the input sections.
                 If numbit = 1 Then
-                    MSG.setCheckAtOutOn(nFone, nbit, True)
-                    MSG.m_strDestino(nFone) = "IO"
-                    IO_OUT(nFone) = True
+                    MSG.setCheckAtOutOn(nLinha, nbit, True)
+                    MSG.m_strDestino(nLinha) = "IO"
+                    IO_OUT(nLinha) = True
                 Else
-                    MSG.setCheckAtOutOn(nFone, nbit, False)
-                    IO_OUT(nFone) = False
+                    MSG.setCheckAtOutOn(nLinha, nbit, False)
+                    IO_OUT(nLinha) = False
                 End If
                 nbit += 1
             Loop While nbit <= 4
-            nFone += 1
-            If nFone > 32 Then GoTo EndSaidaLiga
+            nLinha += 1
+            If nLinha > 32 Then GoTo EndSaidaLiga
         Loop
 EndSaidaLiga:
         ' Busca saidas de IO com permissao para desliga
@@ -372,33 +372,33 @@ EndSaidaLiga:
         Do
             linha = file.ReadLine()
         Loop Until file.EndOfStream Or InStr(linha, "SaidaDesliga:") > 0
-        nFone = 1
+        nLinha = 1
         Do
             linha = file.ReadLine()
             If Not file.EndOfStream And linha = "" Then Continue Do
             If linha = "ContaPulsos:" Then GoTo EndSaidaDesliga
             linha = removenull(linha)
-            nNumeroSerie = Convert.ToUInt64(CDec(linha))
+            nMascara = Convert.ToUInt64(CDec(linha))
             nbit = 1
             Do
-                If nNumeroSerie = 4294967295.0 Then
+                If nMascara = 4294967295.0 Then
                     numbit = 1
                 Else
-                    numbit = nNumeroSerie - 2 * Fix(nNumeroSerie / 2)
-                    nNumeroSerie = Fix(nNumeroSerie / 2)
+                    numbit = nMascara - 2 * Fix(nMascara / 2)
+                    nMascara = Fix(nMascara / 2)
                 End If
                 If numbit = 1 Then
-                    MSG.setCheckAtOutOff(nFone, nbit, True)
-                    MSG.m_strDestino(nFone) = "IO"
-                    IO_OUT(nFone) = True
+                    MSG.setCheckAtOutOff(nLinha, nbit, True)
+                    MSG.m_strDestino(nLinha) = "IO"
+                    IO_OUT(nLinha) = True
                 Else
-                    MSG.setCheckAtOutOff(nFone, nbit, False)
-                    IO_OUT(nFone) = False
+                    MSG.setCheckAtOutOff(nLinha, nbit, False)
+                    IO_OUT(nLinha) = False
                 End If
                 nbit += 1
             Loop While nbit <= 4
-            nFone += 1
-            If nFone > 32 Then GoTo EndSaidaDesliga
+            nLinha += 1
+            If nLinha > 32 Then GoTo EndSaidaDesliga
         Loop
 EndSaidaDesliga:
         ' Busca saidas de IO com permissao para ContaPulso
@@ -408,7 +408,7 @@ EndSaidaDesliga:
         Do
             linha = file.ReadLine()
         Loop Until file.EndOfStream Or InStr(linha, "ContaPulsos:") > 0
-        nFone = 1
+        nLinha = 1
         Do
             linha = file.ReadLine()
             If Not file.EndOfStream And linha = "" Then Continue Do
@@ -416,13 +416,13 @@ EndSaidaDesliga:
             ' A ContaPulsos line applies only to the first message whose "liga" check is set for
             ' this input. Exit For stops at that message.
             For nbit = 1 To 32
-                If MSG.getCheckAtInOn(nbit, nFone) Then
-                    MSG.setConta(nbit, nFone, CLng(linha))
+                If MSG.getCheckAtInOn(nbit, nLinha) Then
+                    MSG.setConta(nbit, nLinha, CLng(linha))
                     Exit For
                 End If
             Next
-            nFone += 1
-            If nFone > 4 Then GoTo EndContaPulsos
+            nLinha += 1
+            If nLinha > 4 Then GoTo EndContaPulsos
         Loop
 EndContaPulsos:
 
@@ -433,7 +433,7 @@ EndContaPulsos:
         Do
             linha = file.ReadLine()
         Loop Until file.EndOfStream Or InStr(linha, "ContadorRapido:") > 0
-        nFone = 1
+        nLinha = 1
         Do
             linha = file.ReadLine()
             If Not file.EndOfStream And linha = "" Then Continue Do
@@ -441,15 +441,15 @@ EndContaPulsos:
             linha = removenull(linha)
             ' ContadorRapido is a pair of lines: the first is a message index and the second is
             ' its counter. An index outside 1 to 32 means the counter is ignored.
-            If nFone = 1 Then
-                ufi32 = Val(linha)
-            ElseIf nFone = 2 Then
-                If ufi32 > 0 And ufi32 <= 32 Then
-                    MSG.m_nCtr(ufi32) = CLng(linha)
+            If nLinha = 1 Then
+                nIndice = Val(linha)
+            ElseIf nLinha = 2 Then
+                If nIndice > 0 And nIndice <= 32 Then
+                    MSG.m_nCtr(nIndice) = CLng(linha)
                 End If
             End If
-            nFone += 1
-            If nFone > 2 Then GoTo EndContadorRapido
+            nLinha += 1
+            If nLinha > 2 Then GoTo EndContadorRapido
         Loop
 EndContadorRapido:
 
@@ -460,16 +460,16 @@ EndContadorRapido:
         Do
             linha = file.ReadLine()
         Loop Until file.EndOfStream Or InStr(linha, "Pulso:") > 0
-        ufi32 = 1
+        nIndice = 1
         Do
             linha = file.ReadLine()
             If Not file.EndOfStream And linha = "" Then Continue Do
             If linha = "DXQ:" Then GoTo EndPulso
 
             linha = removenull(linha)
-            MSG.m_nPulso(ufi32) = CLng(linha)
-            ufi32 += 1
-            If ufi32 > 32 Then GoTo EndPulso
+            MSG.m_nPulso(nIndice) = CLng(linha)
+            nIndice += 1
+            If nIndice > 32 Then GoTo EndPulso
         Loop
 EndPulso:
 
@@ -520,38 +520,38 @@ ErrLer_temp:
         On Error GoTo ErrDesmontaStringDx
 
         Dim st As String
-        Dim nfone As Byte
+        Dim nMsg As Byte
         Dim nBuffer As Long
         Dim st1, st2 As Integer
 
         ' This walks slots 1 to contMsg in order. contMsg is the last slot with a non-blank SMS
         ' line, so blank slots before it are decoded too.
-        For nfone = 1 To contMsg
-            st = MSG.m_strMsgSerial(nfone)
-            MSG.m_nCjDx(nfone) = 0
+        For nMsg = 1 To contMsg
+            st = MSG.m_strMsgSerial(nMsg)
+            MSG.m_nCjDx(nMsg) = 0
             ' Mid past the end of a short record returns "", and Asc("") raises an error. The
             ' handler then ends the loop, and the remaining slots keep their old values.
             If Asc(Mid(st, 4, 1)) = 32 Then
-                MSG.m_nEndDx(nfone) = 0
+                MSG.m_nEndDx(nMsg) = 0
             ElseIf Asc(Mid(st, 4, 1)) <= 256 Then
-                MSG.m_nEndDx(nfone) = CByte(Asc(Mid(st, 4, 1)))
+                MSG.m_nEndDx(nMsg) = CByte(Asc(Mid(st, 4, 1)))
             Else
-                MSG.m_nEndDx(nfone) = 0
+                MSG.m_nEndDx(nMsg) = 0
             End If
             ' Position 5 selects the origin: space or 0 means Celular, 12 means DxNet, and
             ' anything else clears it. An origin already set to IO by the input sections is kept.
             If Asc(Mid(st, 5, 1)) = 32 Or Asc(Mid(st, 5, 1)) = 0 Then
-                If MSG.m_strOrigem(nfone) <> "IO" Then MSG.m_strOrigem(nfone) = "Celular"
+                If MSG.m_strOrigem(nMsg) <> "IO" Then MSG.m_strOrigem(nMsg) = "Celular"
             ElseIf Asc(Mid(st, 5, 1)) = 12 Then
-                If MSG.m_strOrigem(nfone) <> "IO" Then MSG.m_strOrigem(nfone) = "DxNet"
+                If MSG.m_strOrigem(nMsg) <> "IO" Then MSG.m_strOrigem(nMsg) = "DxNet"
             Else
-                MSG.m_strOrigem(nfone) = ""
+                MSG.m_strOrigem(nMsg) = ""
             End If
             ' The destination is the opposite side of the origin, unless it was already set to IO.
-            If MSG.m_strOrigem(nfone) = "DxNet" Then
-                If MSG.m_strDestino(nfone) <> "IO" Then MSG.m_strDestino(nfone) = "Celular"
-            ElseIf MSG.m_strOrigem(nfone) = "Celular" Then
-                If MSG.m_strDestino(nfone) <> "IO" Then MSG.m_strDestino(nfone) = "DxNet"
+            If MSG.m_strOrigem(nMsg) = "DxNet" Then
+                If MSG.m_strDestino(nMsg) <> "IO" Then MSG.m_strDestino(nMsg) = "Celular"
+            ElseIf MSG.m_strOrigem(nMsg) = "Celular" Then
+                If MSG.m_strDestino(nMsg) <> "IO" Then MSG.m_strDestino(nMsg) = "DxNet"
             End If
             If Asc(Mid(st, 8, 1)) = 32 Then
                 st1 = 0
@@ -568,9 +568,9 @@ ErrLer_temp:
             ' 0.
             nBuffer = st1 + (st2 * 256)
             If nBuffer <= 255 Then
-                MSG.m_nVariavel(nfone) = CByte(nBuffer)
+                MSG.m_nVariavel(nMsg) = CByte(nBuffer)
             Else
-                MSG.m_nVariavel(nfone) = 0
+                MSG.m_nVariavel(nMsg) = 0
             End If
             If Asc(Mid(st, 10, 1)) = 32 Then
                 st1 = 0
@@ -585,9 +585,9 @@ ErrLer_temp:
             ' Positions 10 and 11 use the same low-byte-first rule as positions 8 and 9.
             nBuffer = st1 + (st2 * 256)
             If nBuffer <= 255 Then
-                MSG.m_nValor(nfone) = CByte(nBuffer)
+                MSG.m_nValor(nMsg) = CByte(nBuffer)
             Else
-                MSG.m_nValor(nfone) = 0
+                MSG.m_nValor(nMsg) = 0
             End If
         Next
 

@@ -148,12 +148,12 @@ Partial Public Class frmMain
                 ' The buffer has 256 chars and Read fills at most 255, so the last one always
                 ' stays Chr(0). Read returns whatever has arrived, which may be fewer chars, and
                 ' MsgBox then shows only what was filled in.
-                Dim outpuStr(255) As Char
+                Dim chrAnswer(255) As Char
                 Try
                     SerialPort1.ReadTimeout = My.Settings.Timeout ' Timeout
                     ' Read blocks until at least one char arrives. If nothing comes within
                     ' ReadTimeout, it throws the TimeoutException handled below.
-                    SerialPort1.Read(outpuStr, 0, 255) ' Aguarda resposta
+                    SerialPort1.Read(chrAnswer, 0, 255) ' Aguarda resposta
                 Catch ex As TimeoutException
                     MsgBox("Timeout. Não recebeu resposta do equipamento.")
                     SerialPort1.Close()
@@ -175,7 +175,7 @@ Partial Public Class frmMain
                 frmProgressBar.Update()
                 System.Threading.Thread.Sleep(100)
                 frmProgressBar.Close()
-                MsgBox(outpuStr)
+                MsgBox(chrAnswer)
             End If
         Else
             MsgBox("Porta Serial esta em uso por outro aplicativo.")

@@ -96,10 +96,10 @@ Partial Public Class frmMain
     ''' IO.
     ''' </summary>
     Private Function GSDSalva(ByVal pathaux As String) As Boolean
-        Dim m_nPort As Byte
-        Dim m_nLocal As Byte
-        Dim m_nBaud As Integer
-        Dim m_strLine As String
+        Dim nPort As Byte
+        Dim nLocal As Byte
+        Dim nBaud As Integer
+        Dim strLine As String
         Dim FileWriter As StreamWriter
         Dim i As Byte
         Dim j As Byte
@@ -112,128 +112,128 @@ Partial Public Class frmMain
 
 
         ' The version line holds Major.Minor.Revision only; the Build number is left out.
-        m_strLine = "Version: " & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Revision & vbCrLf & "[Local]"
-        FileWriter.WriteLine(m_strLine)
+        strLine = "Version: " & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Revision & vbCrLf & "[Local]"
+        FileWriter.WriteLine(strLine)
         ' The file stores a rate index, not the rate itself. For example, "38400" is written as
         ' "Baud:5", and any unlisted rate falls back to 2, the same index as "9600".
         Select Case m_strBaudSerial
             Case "1200"
-                m_nBaud = 0
+                nBaud = 0
             Case "2400"
-                m_nBaud = 1
+                nBaud = 1
             Case "9600"
-                m_nBaud = 2
+                nBaud = 2
             Case "14400"
-                m_nBaud = 3
+                nBaud = 3
             Case "19200"
-                m_nBaud = 4
+                nBaud = 4
             Case "38400"
-                m_nBaud = 5
+                nBaud = 5
             Case "56000"
-                m_nBaud = 6
+                nBaud = 6
             Case "57600"
-                m_nBaud = 7
+                nBaud = 7
             Case "115200"
-                m_nBaud = 8
+                nBaud = 8
             Case Else
-                m_nBaud = 2
+                nBaud = 2
         End Select
-        m_strLine = "Port: " & m_strPortaSerial & vbCrLf & "Baud:" & m_nBaud & vbCrLf & "ConjuntoLocal:0" & vbCrLf & "EnderecoLocal:0"
-        FileWriter.WriteLine(m_strLine)
-        m_strLine = "CSD:" & vbCrLf & "CSDReceive:" & vbCrLf & "CSDRetry:" & vbCrLf & "CSDRetryValue:" & vbCrLf & "CSDTimeout:" & vbCrLf & "CSDTimeoutValue:"
-        FileWriter.WriteLine(m_strLine)
-        m_strLine = "Indice:0" & vbCrLf & "TelefoneOperadora:" & m_strOperadora & vbCrLf & "[ListaTelefones]"
-        FileWriter.WriteLine(m_strLine)
-        m_strLine = ""
+        strLine = "Port: " & m_strPortaSerial & vbCrLf & "Baud:" & nBaud & vbCrLf & "ConjuntoLocal:0" & vbCrLf & "EnderecoLocal:0"
+        FileWriter.WriteLine(strLine)
+        strLine = "CSD:" & vbCrLf & "CSDReceive:" & vbCrLf & "CSDRetry:" & vbCrLf & "CSDRetryValue:" & vbCrLf & "CSDTimeout:" & vbCrLf & "CSDTimeoutValue:"
+        FileWriter.WriteLine(strLine)
+        strLine = "Indice:0" & vbCrLf & "TelefoneOperadora:" & m_strOperadora & vbCrLf & "[ListaTelefones]"
+        FileWriter.WriteLine(strLine)
+        strLine = ""
         ' Phone slots 1 to 8 are read, so m_strTelefone must reach index 8. Empty slots are
         ' skipped, so saved numbers lose their slot positions.
         For i = 1 To 8
-            If m_strTelefone(i) <> "" Then m_strLine = m_strLine + m_strTelefone(i) & vbCrLf
+            If m_strTelefone(i) <> "" Then strLine = strLine + m_strTelefone(i) & vbCrLf
         Next
-        FileWriter.WriteLine(m_strLine)
-        m_strLine = "[Nodos]"
-        FileWriter.WriteLine(m_strLine)
+        FileWriter.WriteLine(strLine)
+        strLine = "[Nodos]"
+        FileWriter.WriteLine(strLine)
         For i = 0 To 31
             ' The node label is padded to three digits, so node 7 becomes "007". MSG arrays are
             ' read at i + 1 because nodes 0 to 31 map to entries 1 to 32.
-            m_strLine = "Nodo:" & Strings.Right("000" & i, 3) & vbCrLf & "Origem:" & MSG.m_strOrigem(i + 1) & vbCrLf & "Conjunto:" & MSG.m_nCjDx(i + 1) & vbCrLf & "Endereco:" & MSG.m_nEndDx(i + 1) & vbCrLf & "Var:" & MSG.m_nVariavel(i + 1) & vbCrLf & "Value:" & MSG.m_nValor(i + 1)
-            FileWriter.WriteLine(m_strLine)
+            strLine = "Nodo:" & Strings.Right("000" & i, 3) & vbCrLf & "Origem:" & MSG.m_strOrigem(i + 1) & vbCrLf & "Conjunto:" & MSG.m_nCjDx(i + 1) & vbCrLf & "Endereco:" & MSG.m_nEndDx(i + 1) & vbCrLf & "Var:" & MSG.m_nVariavel(i + 1) & vbCrLf & "Value:" & MSG.m_nValor(i + 1)
+            FileWriter.WriteLine(strLine)
 
-            m_strLine = "VarPos:0" & vbCrLf & "LinA1:" & MSG.m_nA1(i + 1) & vbCrLf & "LinA2:" & MSG.m_nA2(i + 1) & vbCrLf & "LinBB:" & MSG.m_nBB(i + 1) & vbCrLf & "LinPt:" & MSG.m_strPt(i + 1) & vbCrLf & "SMS:" & MSG.m_strMsg(i + 1)
-            FileWriter.WriteLine(m_strLine)
-            m_strLine = "Permissoes:"
+            strLine = "VarPos:0" & vbCrLf & "LinA1:" & MSG.m_nA1(i + 1) & vbCrLf & "LinA2:" & MSG.m_nA2(i + 1) & vbCrLf & "LinBB:" & MSG.m_nBB(i + 1) & vbCrLf & "LinPt:" & MSG.m_strPt(i + 1) & vbCrLf & "SMS:" & MSG.m_strMsg(i + 1)
+            FileWriter.WriteLine(strLine)
+            strLine = "Permissoes:"
             For j = 1 To 8
                 ' Each flag is written as 1 or 0 followed by a comma, so the line ends with a
                 ' trailing comma.
-                m_strLine = m_strLine & IIf(MSG.getCheckAt(i + 1, j), 1, 0) & ","
+                strLine = strLine & IIf(MSG.getCheckAt(i + 1, j), 1, 0) & ","
             Next
-            FileWriter.WriteLine(m_strLine)
+            FileWriter.WriteLine(strLine)
         Next
 
-        m_nPort = 5
-        m_strLine = vbCrLf & "[Hardware]" & vbCrLf & m_nPort & vbCrLf
-        FileWriter.WriteLine(m_strLine)
+        nPort = 5
+        strLine = vbCrLf & "[Hardware]" & vbCrLf & nPort & vbCrLf
+        FileWriter.WriteLine(strLine)
 
-        m_nLocal = 200
-        m_strLine = vbCrLf & "[Protocolo]" & vbCrLf & m_nLocal & vbCrLf
-        FileWriter.WriteLine(m_strLine)
+        nLocal = 200
+        strLine = vbCrLf & "[Protocolo]" & vbCrLf & nLocal & vbCrLf
+        FileWriter.WriteLine(strLine)
 
-        m_strLine = "[IO]"    ' Para verificar alteracoes na versao deste arquivo
-        FileWriter.WriteLine(m_strLine)
+        strLine = "[IO]"    ' Para verificar alteracoes na versao deste arquivo
+        FileWriter.WriteLine(strLine)
 
         ' Output lines are written per message, each holding four flags, one per output.
         For i = 1 To 32
-            m_strLine = "Destino:" & MSG.m_strDestino(i)
-            FileWriter.WriteLine(m_strLine)
+            strLine = "Destino:" & MSG.m_strDestino(i)
+            FileWriter.WriteLine(strLine)
 
-            m_strLine = "Saida Liga:"
+            strLine = "Saida Liga:"
             For j = 1 To 4
-                m_strLine = m_strLine & IIf(MSG.getCheckAtOutOn(i, j), 1, 0) & ","
+                strLine = strLine & IIf(MSG.getCheckAtOutOn(i, j), 1, 0) & ","
             Next
-            FileWriter.WriteLine(m_strLine)
+            FileWriter.WriteLine(strLine)
 
-            m_strLine = "Saida Desliga:"
+            strLine = "Saida Desliga:"
             For j = 1 To 4
-                m_strLine = m_strLine & IIf(MSG.getCheckAtOutOff(i, j), 1, 0) & ","
+                strLine = strLine & IIf(MSG.getCheckAtOutOff(i, j), 1, 0) & ","
             Next
-            FileWriter.WriteLine(m_strLine)
+            FileWriter.WriteLine(strLine)
         Next
 
         ' Input lines are laid out the other way round from output lines. There is one line per
         ' input (1 to 4), each holding 32 flags, one per message.
         For j = 1 To 4
-            m_strLine = "Entrada Liga:"
+            strLine = "Entrada Liga:"
             For i = 1 To 32
-                m_strLine = m_strLine & IIf(MSG.getCheckAtInOn(i, j), 1, 0) & ","
+                strLine = strLine & IIf(MSG.getCheckAtInOn(i, j), 1, 0) & ","
             Next
-            FileWriter.WriteLine(m_strLine)
+            FileWriter.WriteLine(strLine)
 
-            m_strLine = "Entrada Desliga:"
+            strLine = "Entrada Desliga:"
             For i = 1 To 32
-                m_strLine = m_strLine & IIf(MSG.getCheckAtInOff(i, j), 1, 0) & ","
+                strLine = strLine & IIf(MSG.getCheckAtInOff(i, j), 1, 0) & ","
             Next
-            FileWriter.WriteLine(m_strLine)
+            FileWriter.WriteLine(strLine)
         Next
 
         For j = 1 To 4
-            m_strLine = "Conta Pulsos:"
+            strLine = "Conta Pulsos:"
             For i = 1 To 32
-                m_strLine += CStr(MSG.getConta(i, j)) & ","
+                strLine += CStr(MSG.getConta(i, j)) & ","
             Next
-            FileWriter.WriteLine(m_strLine)
+            FileWriter.WriteLine(strLine)
         Next
 
-        m_strLine = "Ctr:"
+        strLine = "Ctr:"
         For i = 1 To 32
-            m_strLine += CStr(MSG.m_nCtr(i)) & ","
+            strLine += CStr(MSG.m_nCtr(i)) & ","
         Next
-        FileWriter.WriteLine(m_strLine)
+        FileWriter.WriteLine(strLine)
 
-        m_strLine = "Pulso:"
+        strLine = "Pulso:"
         For i = 1 To 32
-            m_strLine += CStr(MSG.m_nPulso(i)) & ","
+            strLine += CStr(MSG.m_nPulso(i)) & ","
         Next
-        FileWriter.WriteLine(m_strLine)
+        FileWriter.WriteLine(strLine)
 
         FileWriter.Close()
 

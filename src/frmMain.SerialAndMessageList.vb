@@ -105,11 +105,11 @@ Partial Public Class frmMain
 
         On Error Resume Next
         Dim bit As Long
-        Dim carry As Long
+        Dim i As Long
         Dim temp As Long
         temp = c
         calccks = c
-        For carry = 0 To 7
+        For i = 0 To 7
 
             bit = temp Xor Checksum
             bit = bit And 1
