@@ -181,13 +181,11 @@ TryAgain:
     End Function
 
     Private Function EnviaBytes(ByVal strCmd As String, ByVal strAnswer As String) As Boolean
-        Dim strInput As String
         Dim Count As Integer = 1
 
 TryAgain:
         Try
-            strInput = strCmd
-            SerialPort1.Write(strInput)
+            SerialPort1.Write(strCmd)
 
             ' The send waits until the output buffer drains, so the 100 ms pause and the read
             ' start only after the command has left.

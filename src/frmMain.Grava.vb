@@ -78,7 +78,7 @@ Partial Public Class frmMain
             For c = 1 To 8
                 nPermissao = 0
                 For d = 1 To 32
-                    nPermissao += IIf(MSG.getCheckAt(d, c), "1", "0") * (2 ^ (d - 1))
+                    nPermissao += IIf(MSG.getCheckAt(d, c), 1, 0) * (2 ^ (d - 1))
                 Next
                 UpdateProgressBar("Gravando PER" & Format(c, "00") & "...")
                 If Not EnviaComando(My.Settings.PIN, "PER" & Format(c, "00"), nPermissao) Then
@@ -105,8 +105,8 @@ Partial Public Class frmMain
                 nValor = 0
                 nValorDesliga = 0
                 For d = 1 To 4
-                    nValor += IIf(MSG.getCheckAtOutOn(c, d), "1", "0") * (2 ^ (d - 1))
-                    nValorDesliga += IIf(MSG.getCheckAtOutOff(c, d), "1", "0") * (2 ^ (d - 1))
+                    nValor += IIf(MSG.getCheckAtOutOn(c, d), 1, 0) * (2 ^ (d - 1))
+                    nValorDesliga += IIf(MSG.getCheckAtOutOff(c, d), 1, 0) * (2 ^ (d - 1))
                 Next
                 UpdateProgressBar("Gravando SLG" & Format(c, "00") & "...")
                 If Not EnviaComando(My.Settings.PIN, "SLG" & Format(c, "00"), nValor) Then
@@ -130,8 +130,8 @@ Partial Public Class frmMain
                 nValor = 0
                 nValorDesliga = 0
                 For c = 1 To 32
-                    nValor += IIf(MSG.getCheckAtInOn(c, d), "1", "0") * (2 ^ (c - 1))
-                    nValorDesliga += IIf(MSG.getCheckAtInOff(c, d), "1", "0") * (2 ^ (c - 1))
+                    nValor += IIf(MSG.getCheckAtInOn(c, d), 1, 0) * (2 ^ (c - 1))
+                    nValorDesliga += IIf(MSG.getCheckAtInOff(c, d), 1, 0) * (2 ^ (c - 1))
                 Next
                 UpdateProgressBar("Gravando ELG" & Format(d, "00") & "...")
                 If Not EnviaComando(My.Settings.PIN, "ELG" & Format(d, "00"), nValor) Then
@@ -334,13 +334,11 @@ Partial Public Class frmMain
     Private Function MontaDXQ() As String
         ' Checksum is a shared field, so it must be reset to &HFFFF before every frame.
         Checksum = &HFFFF ' Inicializa checksum
-        Dim i As Byte
         MontaDXQ = ""
-        i = 0
         ' Only the bytes from the third onward pass through calccks. The two leading bytes are
         ' outside the checksum.
-        MontaDXQ = MontaDXQ & Chr(&H1) & Chr(&H4) & Chr(i)
-        calccks(i)
+        MontaDXQ = MontaDXQ & Chr(&H1) & Chr(&H4) & Chr(0)
+        calccks(0)
         MontaDXQ = MontaDXQ & Chr(&HC)
         calccks(&HC)
         ' The checksum is appended low byte first.
@@ -398,7 +396,6 @@ Partial Public Class frmMain
                 MontaStringDx = MontaStringDx & Chr(0)
             Next
         End If
-        MontaStringDx = MontaStringDx
     End Function
     ''' <summary>
     ''' Sends "PIN CMD PARAM" with no terminator and makes up to three attempts. A read timeout
@@ -448,12 +445,10 @@ Partial Public Class frmMain
     ''' Sends strCmd as is, with the same three-attempt and timeout rules as EnviaComando.
     ''' </summary>
     Private Function EnviaBytes(strCmd As String, strAnswer As String) As Boolean
-        Dim strCommand As String
         Dim i As Integer
         For i = 1 To 3
             Try
-                strCommand = strCmd
-                SerialPort1.Write(strCommand)
+                SerialPort1.Write(strCmd)
                 While SerialPort1.BytesToWrite > 0
                     Thread.Sleep(1)
                 End While

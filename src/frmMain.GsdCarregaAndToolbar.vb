@@ -9,7 +9,7 @@ Partial Public Class frmMain
 
         Dim I As Byte, J As Byte, K As Byte
         Dim velocidade As Integer
-        Dim inicio, fim As Integer
+        Dim fim As Integer
 
         Dim objFile As New StreamReader(pathaux, System.Text.Encoding.UTF8, False, 4096)
         objFile.BaseStream.Seek(0, SeekOrigin.Begin)
@@ -399,8 +399,7 @@ Partial Public Class frmMain
         End If
         Exit Sub
 Erro:
-        Dim N As MsgBoxResult
-        N = MsgBox("Erro " & Err.Number & ", " & Err.Description, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Erro")
+        MsgBox("Erro " & Err.Number & ", " & Err.Description, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Erro")
         ' Resume Next carries on after the failing statement. If GSDCarrega throws, lvwMsgFillAll
         ' still runs on whatever was loaded before the error.
         Resume Next
@@ -416,15 +415,14 @@ Erro:
         Dim Nr As Byte
 
         If (m_strPath <> "") Then
-            Dim resp As String
-            ' OkCancel (1) plus AbortRetryIgnore (2) adds up to style 3, so the box shows
-            ' Yes/No/Cancel. 6 is Yes and saves the settings and the current file, 2 is Cancel and
-            ' aborts, and No (7) goes on without saving.
-            resp = CInt(MsgBox("Deseja salvar as alterações?", MsgBoxStyle.Exclamation + MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore, "Atenção"))
-            If (resp = 6) Then
+            Dim resp As MsgBoxResult
+            ' Yes saves the settings and the current file, Cancel aborts, and No goes on without
+            ' saving.
+            resp = MsgBox("Deseja salvar as alterações?", MsgBoxStyle.Exclamation + MsgBoxStyle.YesNoCancel, "Atenção")
+            If (resp = MsgBoxResult.Yes) Then
                 My.Settings.Save()
                 GSDSalva(m_strPath)
-            ElseIf (resp = 2) Then
+            ElseIf (resp = MsgBoxResult.Cancel) Then
                 Exit Sub
             End If
         End If
@@ -451,8 +449,7 @@ Erro:
         End If
         Exit Sub
 Erro:
-        Dim N As MsgBoxResult
-        N = MsgBox("Erro " & Err.Number & ", " & Err.Description, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Erro")
+        MsgBox("Erro " & Err.Number & ", " & Err.Description, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Erro")
         Resume Next
     End Sub
 

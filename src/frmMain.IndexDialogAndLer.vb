@@ -56,8 +56,7 @@ Partial Public Class frmMain
             ' Phones are indexed 1 to 8, so m_strTelefone needs at least 9 elements. List rows are
             ' 0-based, so phone i is row i - 1.
             For i = 1 To 8 'máximo de 8 números
-                Dim ListViewItem1 As New ListViewItem()
-                ListViewItem1 = New ListViewItem(Str(i), m_strTelefone(i))
+                Dim ListViewItem1 As New ListViewItem(Str(i), m_strTelefone(i))
                 ListViewItem1.SubItems.Add(m_strTelefone(i))
                 .lvwTelefones.Items.Add(ListViewItem1)
                 .lvwTelefones.Items(i - 1).Checked = MSG.getCheckAt(Index, i)
@@ -261,14 +260,14 @@ Partial Public Class frmMain
 #Region "Tratamento de Eventos"
 
     Private Sub tsmNovo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmNovo.Click
-        Dim strResp As String
+        Dim resp As MsgBoxResult
         Dim i As Byte
         ' The prompt appears only when a file path is set. Yes persists My.Settings and saves the
         ' current file; Cancel leaves everything as it was.
         If m_strPath <> "" Then
-            strResp = MsgBox("Deseja salvar as alterações?", _
+            resp = MsgBox("Deseja salvar as alterações?", _
                          MsgBoxStyle.YesNoCancel + MsgBoxStyle.Exclamation, "Atenção")
-            Select Case strResp
+            Select Case resp
                 Case MsgBoxResult.Yes
                     My.Settings.Save()
                     GSDSalva(m_strPath)
@@ -417,12 +416,10 @@ Erro_Handler:
         OpenProgressBar("Lendo configuração...", 15)
         If OpenPort() Then
 
-            Dim x As String
             Try
 
-                x = My.Settings.PIN & " LTA" ' LETURA 
                 ' The stored PIN, which tsmLer_Click saved just before, prefixes the read command.
-                SerialPort1.Write(x)
+                SerialPort1.Write(My.Settings.PIN & " LTA") ' LETURA
 
                 ' Polls every 1 ms until the output buffer has drained, so reading starts only
                 ' after the whole command has left the port.

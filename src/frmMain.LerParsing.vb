@@ -61,7 +61,7 @@ EndFones:
             Do
                 ' An all-ones value (4294967295) is not halved, so every one of the 32 bits reads
                 ' as set. Any other value is split into bits by halving, lowest bit first.
-                If nMascara = 4294967295.0 Then
+                If nMascara = UInteger.MaxValue Then
                     numbit = 1
                 Else
                     ' The remainder after halving is the current lowest bit. For example, 6 gives
@@ -121,7 +121,6 @@ EndSMS:
         Do
             bufferMSG = ""
             For cont = 1 To nBuffer
-                nCont = 0
                 nCont = file.Read
                 ' Only a CR in the first position of a record gets special treatment. A CR
                 ' anywhere else is just copied into the buffer.
@@ -156,7 +155,6 @@ EndSMS:
         ' Lê informações dentro de NUM: em ordem sequencial
         ' Verifica se existe algo após NUM em modelagens anteriores
 
-        file.BaseStream.Seek(0, SeekOrigin.Begin)
         file.BaseStream.Seek(0, SeekOrigin.Begin)
         file.DiscardBufferedData()
         Do
@@ -267,7 +265,7 @@ EndLIN:
             nMascara = Convert.ToUInt64(CDec(linha))
             nbit = 1
             Do
-                If nMascara = 4294967295.0 Then
+                If nMascara = UInteger.MaxValue Then
                     numbit = 1
                 Else
                     numbit = nMascara - 2 * Fix(nMascara / 2)
@@ -305,7 +303,7 @@ EndEntradaLiga:
             nMascara = Convert.ToUInt64(CDec(linha))
             nbit = 1
             Do
-                If nMascara = 4294967295.0 Then
+                If nMascara = UInteger.MaxValue Then
                     numbit = 1
                 Else
                     numbit = nMascara - 2 * Fix(nMascara / 2)
@@ -342,7 +340,7 @@ EndEntradaDesliga:
             nMascara = Convert.ToUInt64(CDec(linha))
             nbit = 1
             Do
-                If nMascara = 4294967295.0 Then
+                If nMascara = UInteger.MaxValue Then
                     numbit = 1
                 Else
                     numbit = nMascara - 2 * Fix(nMascara / 2)
@@ -381,7 +379,7 @@ EndSaidaLiga:
             nMascara = Convert.ToUInt64(CDec(linha))
             nbit = 1
             Do
-                If nMascara = 4294967295.0 Then
+                If nMascara = UInteger.MaxValue Then
                     numbit = 1
                 Else
                     numbit = nMascara - 2 * Fix(nMascara / 2)
@@ -647,7 +645,7 @@ ErrtsmSalvarComo_Click:
                 CloseProgressBar()
                 ClosePort()
             Else
-                MsgBox("Porta Serial esta em uso por outro aplicativo.", , )
+                MsgBox("Porta Serial esta em uso por outro aplicativo.")
                 frmProgressBar.Close()
             End If
         End If

@@ -54,7 +54,7 @@ Partial Public Class frmMain
 
     Private Sub frmTelefonesInit()
         Dim i As Byte
-        Dim myListItem As New System.Windows.Forms.ListViewItem
+        Dim myListItem As System.Windows.Forms.ListViewItem
 
         With frmTelefones
             .lvwTelefones.Items.Clear()
@@ -219,8 +219,7 @@ Partial Public Class frmMain
 
 
         If m_strPath = "" Then
-            ' MsgBox returns 7 for No, so No leaves without saving.
-            If CByte(MsgBox("Ainda não há arquivos selecionados, deseja criar um novo?", MsgBoxStyle.YesNo, "Salvar")) = 7 Then
+            If MsgBox("Ainda não há arquivos selecionados, deseja criar um novo?", MsgBoxStyle.YesNo, "Salvar") = MsgBoxResult.No Then
                 Exit Sub
             Else
                 ' Salva em um novo arquivo

@@ -5,7 +5,6 @@ Partial Public Class frmMain
 
     Private Sub tsmAlteraSenha_Click(sender As Object, e As EventArgs) Handles tsmAlteraSenha.Click
         Dim nRes As Integer
-        Dim nAux As Integer
         frmPin.txtPin.Text = My.Settings.PIN
         nRes = frmPin.ShowDialog(Me)
         If nRes = Windows.Forms.DialogResult.OK Then
@@ -32,8 +31,6 @@ Partial Public Class frmMain
 
     Private Sub tsmReset_Click(sender As Object, e As EventArgs) Handles tsmReset.Click
         Dim nRes As Integer
-        Dim nAux As Integer
-        Dim strCom As String
 
         nRes = MsgBox("Tem certeza que quer resetar sua senha? ", vbQuestion + vbCritical + vbYesNo)
         If nRes = vbNo Then

@@ -31,13 +31,13 @@ Partial Public Class frmMain
             ' Eight cells, in order, match the permission columns 01 to 08 in the header.
             For j = 1 To 8
                 ' Permissões
-                If (MSG.getCheckAt(CInt(i), CInt(j))) Then
+                If (MSG.getCheckAt(i, j)) Then
                     strTmp = strTmp & "X   "
                 Else
                     strTmp = strTmp & " -   "
                 End If
             Next j
-            Prt.Print(vbTab & Format(Str(i), "  00") & vbTab & vbTab & MSG.m_strOrigem(CInt(i)) & vbTab & vbTab & MSG.m_nCjDx(CInt(i)) & vbTab & MSG.m_nEndDx(CInt(i)) & vbTab & MSG.m_nVariavel(CInt(i)) & vbTab & MSG.m_nValor(CInt(i)) & vbTab & MSG.m_nA1(CInt(i)) & vbTab & MSG.m_nA2(CInt(i)) & vbTab & MSG.m_nBB(CInt(i)) & vbTab & MSG.m_strPt(CInt(i)) & vbTab & " " & strTmp & vbTab & MSG.m_strMsg(CInt(i)))
+            Prt.Print(vbTab & Format(Str(i), "  00") & vbTab & vbTab & MSG.m_strOrigem(i) & vbTab & vbTab & MSG.m_nCjDx(i) & vbTab & MSG.m_nEndDx(i) & vbTab & MSG.m_nVariavel(i) & vbTab & MSG.m_nValor(i) & vbTab & MSG.m_nA1(i) & vbTab & MSG.m_nA2(i) & vbTab & MSG.m_nBB(i) & vbTab & MSG.m_strPt(i) & vbTab & " " & strTmp & vbTab & MSG.m_strMsg(i))
         Next i
         Prt.Print(vbTab & " ")
         Prt.Print(vbTab & " ")
@@ -45,7 +45,7 @@ Partial Public Class frmMain
         Prt.Print(vbTab & "Lista de Telefones:")
         Prt.Print(vbTab & "Índice               Telefones")
         For i = 1 To 8
-            Prt.Print(vbTab & Format(Str(i), "  00") & vbTab & vbTab & m_strTelefone(CInt(i)))
+            Prt.Print(vbTab & Format(Str(i), "  00") & vbTab & vbTab & m_strTelefone(i))
         Next i
         Prt.Print(vbTab & " ")
 

@@ -189,10 +189,7 @@ Partial Public Class frmMain
 
         'se o nome do arquivo corrente for vazio
         If m_strPath = "" Then
-            Dim Res As Byte
-            ' MsgBox returns 6 for Yes and 7 for No, so a Byte holds the result.
-            Res = MsgBox("Ainda não há arquivos selecionados, deseja criar um novo?", MsgBoxStyle.YesNo, "Salvar")
-            If Res = vbNo Then Exit Sub
+            If MsgBox("Ainda não há arquivos selecionados, deseja criar um novo?", MsgBoxStyle.YesNo, "Salvar") = vbNo Then Exit Sub
         End If
 
 

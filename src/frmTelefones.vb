@@ -1,5 +1,3 @@
-Imports System.Windows.Forms.ListView
-
 Public Class frmTelefones
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
@@ -15,7 +13,7 @@ Public Class frmTelefones
 
     Private Sub fillTelefones()
         Dim i As Byte
-        Dim lvwitm As New ListViewItem
+        Dim lvwitm As ListViewItem
         lvwTelefones.Items.Clear()
         ' Rows are numbered 1 to 8, matching the positions in frmMain.m_strTelefone.
         For i = 1 To 8
